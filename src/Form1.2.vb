@@ -223,7 +223,8 @@ Partial Public Class Form1
         getarp()
         current_int = ""
         constr = ""
-        Me.ToolStripButton7.PerformClick()
+        ' The Framework clicks only an available item; this preset button is hidden.
+        If Me.ToolStripButton7.Available Then Me.ToolStripButton7.PerformClick()
         kaishi_total = True
         jiqima()
 

@@ -451,5 +451,97 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Refills the route table from the routes that getdata saved, by Button10_Click's rules.
+    ''' </summary>
+    Public Sub getiproute()
+        RichTextBox1.Text = ""
+        If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showiproute.txt") Then
+            RichTextBox1.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\txt_showiproute.txt")
+        End If
+        Button10_Click(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Refills the interface table from the saved "show interface" output; each interface's
+    ''' block of the running configuration goes into setting, as shint collects it.
+    ''' </summary>
+    Public Sub getinterface()
+        InterfaceTableAdapter.Fill(DataDataSet._interface)
+        If Not My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showinterface.txt") Then Exit Sub
+        Dim row As DataRow = Nothing
+        For Each str As String In IO.File.ReadAllLines(Application.StartupPath + "\txt_showinterface.txt")
+            If str.Contains(" line protocol is ") And Not str.StartsWith(" ") Then
+                row = DataDataSet._interface.Rows.Add()
+                row("interface") = str.Substring(0, InStr(str, " is ") - 1)
+                row("stat_boo") = str.Contains("line protocol is up")
+                row("admin_boo") = Not str.Contains("administratively down")
+            ElseIf row IsNot Nothing Then
+                str = str.Trim
+                If str.StartsWith("Description: ") Then row("description") = str.Substring(13)
+                If str.StartsWith("Internet address is ") Then row("ipaddress") = str.Substring(20)
+                If str.StartsWith("5 minute input rate ") Then row("inputrate") = Val(str.Substring(20)) / 1000000
+                If str.StartsWith("5 minute output rate ") Then row("outputrate") = Val(str.Substring(21)) / 1000000
+            End If
+        Next
+        If Not My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showrunning.txt") Then Exit Sub
+        row = Nothing
+        For Each str As String In IO.File.ReadAllLines(Application.StartupPath + "\txt_showrunning.txt")
+            If str.Contains("!") Then
+                row = Nothing
+            ElseIf InStr(str, "interface ") = 1 Then
+                row = Nothing
+                For Each r As DataRow In DataDataSet._interface.Rows
+                    If r("interface") = str.Substring(10) Then row = r
+                Next
+            ElseIf row IsNot Nothing Then
+                row("setting") = row("setting") & str & vbCrLf
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Refills the ACL table from the saved running configuration: a row for each numbered list
+    ''' (access-list N) and for each named one (ip access-list standard|extended NAME).
+    ''' </summary>
+    Public Sub getacl()
+        AccesslistTableAdapter.Fill(DataDataSet.accesslist)
+        If Not My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showrunning.txt") Then Exit Sub
+        Dim names As New List(Of String)
+        For Each str As String In IO.File.ReadAllLines(Application.StartupPath + "\txt_showrunning.txt")
+            Dim words() As String = str.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim row As DataRow = Nothing
+            If words.Length > 2 AndAlso words(0) = "access-list" AndAlso Not names.Contains(words(1)) Then
+                names.Add(words(1))
+                row = DataDataSet.accesslist.Rows.Add()
+                row("name") = words(1)
+                row("mingming") = False
+            ElseIf words.Length = 4 AndAlso str.StartsWith("ip access-list ") AndAlso (words(2) = "standard" Or words(2) = "extended") Then
+                row = DataDataSet.accesslist.Rows.Add()
+                row("name") = words(3)
+                row("mingming") = True
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Refills the ARP table from the saved "show arp" output, a row for each Internet entry.
+    ''' </summary>
+    Public Sub getarp()
+        ArpTableAdapter.Fill(DataDataSet.arp)
+        If Not My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showarp.txt") Then Exit Sub
+        For Each str As String In IO.File.ReadAllLines(Application.StartupPath + "\txt_showarp.txt")
+            Dim words() As String = str.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            If words.Length >= 5 AndAlso words(0) = "Internet" Then
+                Dim row As DataRow = DataDataSet.arp.Rows.Add()
+                row("Protocol") = words(0)
+                row("Address") = words(1)
+                row("Age") = words(2)
+                row("mac") = words(3)
+                row("Type") = words(4)
+                If words.Length > 5 Then row("Interface") = words(5)
+            End If
+        Next
+    End Sub
 
 End Class

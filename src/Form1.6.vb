@@ -442,6 +442,78 @@ Partial Public Class Form1
         Form_static_route.ShowDialog()
     End Sub
 
+    ''' <summary>
+    ''' Checks the toolbar button alone, as ToolStripDropDownButton1_Click does.
+    ''' </summary>
+    Private Sub checkbutton(ByVal button As ToolStripButton)
+        For Each b As ToolStripButton In New ToolStripButton() {btn_duankou, btn_luyoubiao, btn_wendu, btn_acl, btn_arp, btn_jingtailuyou, btn_celueluyou}
+            b.Checked = b Is button
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Checks the view's button alone and shows the given views alone.
+    ''' </summary>
+    Private Sub showview(ByVal button As ToolStripButton, ByVal ParamArray views() As Control)
+        checkbutton(button)
+        For Each c As Control In New Control() {DataGridView1, DataGridView2, DataGridView3, DataGridView4, RichTextBox1, Button_addacl, Button_delacl}
+            c.Visible = Array.IndexOf(views, c) >= 0
+        Next
+    End Sub
+
+    Private Sub btn_duankou_Click(sender As System.Object, e As System.EventArgs) Handles btn_duankou.Click
+        showview(btn_duankou, DataGridView2)
+    End Sub
+
+    Private Sub btn_luyoubiao_Click(sender As System.Object, e As System.EventArgs) Handles btn_luyoubiao.Click
+        showview(btn_luyoubiao, DataGridView1)
+    End Sub
+
+    Private Sub btn_acl_Click(sender As System.Object, e As System.EventArgs) Handles btn_acl.Click
+        showview(btn_acl, DataGridView3, Button_addacl, Button_delacl)
+    End Sub
+
+    Private Sub btn_arp_Click(sender As System.Object, e As System.EventArgs) Handles btn_arp.Click
+        showview(btn_arp, DataGridView4)
+    End Sub
+
+    Private Sub btn_wendu_Click(sender As System.Object, e As System.EventArgs) Handles btn_wendu.Click
+        RichTextBox1.Text = ""
+        If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showenvironmenttemperature.txt") Then
+            RichTextBox1.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\txt_showenvironmenttemperature.txt")
+        End If
+        showview(btn_wendu, RichTextBox1)
+    End Sub
+
+    Private Sub btn_celueluyou_Click(sender As System.Object, e As System.EventArgs) Handles btn_celueluyou.Click
+        checkbutton(btn_celueluyou)
+        Form_policy.ShowDialog()
+    End Sub
+
+    Private Sub DataGridView4_CellMouseDown(sender As System.Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView4.CellMouseDown
+        If e.RowIndex < 0 Or e.ColumnIndex < 0 Then Exit Sub
+        DataGridView4.CurrentCell = DataGridView4.Rows(e.RowIndex).Cells(e.ColumnIndex)
+        datagridview4col = e.ColumnIndex
+    End Sub
+
+    Private Sub DataGridView4_VisibleChanged(sender As System.Object, e As System.EventArgs) Handles DataGridView4.VisibleChanged
+        DataGridView4.ContextMenuStrip = If(DataGridView4.Visible, ContextMenuStrip1, Nothing)
+    End Sub
+
+    Private Sub 按点击列筛选ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 按点击列筛选ToolStripMenuItem.Click
+        If datagridview4col < 0 Or DataGridView4.CurrentCell Is Nothing Then Exit Sub
+        bsarp.Filter = "[" & DataGridView4.Columns(datagridview4col).DataPropertyName & "] = '" & Replace(CStr(DataGridView4.CurrentCell.Value), "'", "''") & "'"
+    End Sub
+
+    Private Sub 取消筛选ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 取消筛选ToolStripMenuItem.Click
+        bsarp.RemoveFilter()
+        datagridview4col = -1
+    End Sub
+
+    Private Sub CheckBox1_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBox1.CheckedChanged
+        usernametext.Enabled = CheckBox1.Checked
+    End Sub
+
     Private Sub ToolStripButton8_Click(sender As System.Object, e As System.EventArgs)
 
     End Sub

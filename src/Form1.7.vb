@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button3_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btngetdata.Click
 
 
         hostip = ComboBox1.Text
@@ -32,6 +32,7 @@ Partial Public Class Form1
 
             My.Settings.lasthost = ComboBox1.Text
             My.Settings.Save()
+            savehistory()
 
             cal_next_int()
         End If
@@ -40,6 +41,24 @@ Partial Public Class Form1
     End Sub
 
 
+
+    ''' <summary>
+    ''' Remembers the host for the logged-in user, with the passwords only when 保存密码 is ticked.
+    ''' </summary>
+    Private Sub savehistory()
+        Dim row As DataRow = Nothing
+        For Each r As DataRow In Me.DataDataSet.history.Rows
+            If r.RowState <> DataRowState.Deleted AndAlso r("host") = ComboBox1.Text And r("usernow") = usernow Then row = r
+        Next
+        If row Is Nothing Then row = Me.DataDataSet.history.Rows.Add()
+        row("host") = ComboBox1.Text
+        row("usernow") = usernow
+        row("usernametext") = If(CheckBox1.Checked, usernametext.Text, "")
+        row("passwordtext") = If(CheckBox3.Checked, passwordtext.Text, "")
+        row("enable") = If(CheckBox3.Checked, enablepasswordtext.Text, "")
+        Me.HistoryTableAdapter.Update(Me.DataDataSet.history)
+        If Not Me.ComboBox1.Items.Contains(ComboBox1.Text) Then Me.ComboBox1.Items.Add(ComboBox1.Text)
+    End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
 

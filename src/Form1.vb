@@ -7,7 +7,7 @@ Partial Public Class Form1
     ''' Drives telnet through a hidden cmd.exe session, sending the login, enable and show
     ''' running-config lines in that order, then shows everything the shell printed.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
 
 
@@ -43,7 +43,7 @@ Partial Public Class Form1
     ''' Starts a hidden telnet session and checks its output for a password request, showing an
     ''' error box when none appears.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
 
         Dim p As New Process
