@@ -456,6 +456,9 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub getiproute()
         RichTextBox1.Text = ""
+        ' Mono's DeleteFile fails when asked for the recycle bin, as Button10_Click asks for its
+        ' scratch file; so that file is deleted here first.
+        If My.Computer.FileSystem.FileExists(Application.StartupPath & "temp.txt") Then My.Computer.FileSystem.DeleteFile(Application.StartupPath & "temp.txt")
         If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showiproute.txt") Then
             RichTextBox1.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\txt_showiproute.txt")
         End If

@@ -15,6 +15,10 @@ Public Class Formuser
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Validate()
         Me.bsuser.EndEdit()
+        ' A row without a user name, such as one the grid added for its new row, is no user.
+        For Each row As DataRow In Me.DataDataSet.user.Select()
+            If row("username") = "" Then row.Delete()
+        Next
         Me.UserTableAdapter.Update(Me.DataDataSet.user)
     End Sub
 

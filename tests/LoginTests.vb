@@ -1,0 +1,80 @@
+''' <summary>
+''' Logging in, and the windows of the system menu.
+''' </summary>
+Public Class LoginTests
+
+    <Fact>
+    Public Sub Shipped_user_opens_the_main_window_with_its_rights()
+        If Spawned() Then Return
+        Dim main As Form1 = Login()
+        Assert.Equal("admin", usernow)
+        Assert.True(Ui.Do(Function() main.MenuStrip1.Enabled And main.ToolStrip1.Enabled And main.btnuser.Enabled And main.Button_addacl.Enabled))
+        Assert.True(shiyong)
+        Assert.False(Ui.Do(Function() Application.OpenForms.OfType(Of LoginForm2)().Single().Visible))
+        ' The hidden preset button is not clicked: no connection is made at start.
+        Assert.Equal("", Ui.Do(Function() main.ComboBox1.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Wrong_password_is_refused_and_the_login_window_stays()
+        If Spawned() Then Return
+        Dim form As LoginForm2 = StartProgram()
+        Ui.Post(Sub()
+                    form.UsernameTextBox.Text = "admin"
+                    form.PasswordTextBox.Text = "wrong"
+                    form.OK.PerformClick()
+                End Sub)
+        Assert.Equal("用户名或密码错误。", Message())
+        Assert.True(Ui.Do(Function() form.Visible And Not Application.OpenForms.OfType(Of Form1)().Any()))
+    End Sub
+
+    <Fact>
+    Public Sub A_user_added_in_user_management_can_log_in()
+        If Spawned() Then Return
+        Dim main As Form1 = Login()
+        Ui.Post(Sub() main.用户管理ToolStripMenuItem.PerformClick())
+        Dim users As Formuser = WaitForForm(Of Formuser)()
+        Ui.Do(Sub()
+                  Dim row As DataRowView = DirectCast(users.bsuser.AddNew(), DataRowView)
+                  row("username") = "operator"
+                  row("password") = "op123"
+                  row("readon") = False
+                  row.EndEdit()
+                  users.Button2.PerformClick()
+                  users.Button3.PerformClick()
+              End Sub)
+        Ui.Do(Sub()
+                  Dim again As New LoginForm2
+                  again.Show()
+                  again.UsernameTextBox.Text = "operator"
+                  again.PasswordTextBox.Text = "op123"
+                  again.OK.PerformClick()
+              End Sub)
+        Assert.Equal("operator", usernow)
+        Assert.False(readon)
+        Assert.False(role_admin)
+    End Sub
+
+    <Fact>
+    Public Sub Log_window_shows_log_txt()
+        If Spawned() Then Return
+        File.WriteAllText(Beside("log.txt"), "日期：2026-12-01 10:00:00  登录用户：admin  操作命令：conf t")
+        Dim main As Form1 = Login()
+        Ui.Post(Sub() main.日志ToolStripMenuItem.PerformClick())
+        Dim log As Formlog = WaitForForm(Of Formlog)()
+        Assert.Contains("登录用户：admin  操作命令：conf t", Ui.Do(Function() log.TextBox1.Text))
+        Ui.Do(Sub() log.Button1.PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub About_window_shows_the_version()
+        If Spawned() Then Return
+        Dim main As Form1 = Login()
+        Ui.Post(Sub() main.关于ToolStripMenuItem.PerformClick())
+        Dim about As Formabout = WaitForForm(Of Formabout)()
+        ' My.Application.Info describes the running program: here, the test's own exe.
+        Dim program As Reflection.Assembly = Reflection.Assembly.GetEntryAssembly()
+        Assert.Equal("版本：" & program.GetName().Version.ToString(), Ui.Do(Function() about.Label2.Text))
+        Assert.Equal(program.GetCustomAttributes(GetType(Reflection.AssemblyProductAttribute), False).Cast(Of Reflection.AssemblyProductAttribute)().Single().Product, Ui.Do(Function() about.Label1.Text))
+    End Sub
+End Class
