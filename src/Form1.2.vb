@@ -180,6 +180,11 @@ Partial Public Class Form1
 
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono resolves bsarp's member while DataDataSetBindingSource, set later in
+        ' InitializeComponent, has no data set yet, and the ARP grid stays empty; naming the
+        ' member again now binds it to the arp table.
+        Me.bsarp.DataMember = ""
+        Me.bsarp.DataMember = "arp"
         Me.HistoryTableAdapter.Fill(Me.DataDataSet.history)
         Me.UserTableAdapter.Fill(Me.DataDataSet.user)
         Me.ComboBox1.Items.Clear()

@@ -13,6 +13,7 @@ Imports System.Runtime.CompilerServices
 ''' </summary>
 Public Module Harness
     Private ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
+    Private Const Passed As String = "-- the test has passed --"
     Private ReadOnly Root As String = Path.GetFullPath(Path.Combine(Here, "..", "..", "..", ".."))
 
     ''' <summary>
@@ -48,7 +49,9 @@ Public Module Harness
                 Assert.Fail("the test did not end within 4 minutes" & vbLf & output.Result & errors.Result)
             End If
             child.WaitForExit()
-            Assert.True(child.ExitCode = 0, errors.Result & output.Result)
+            ' Mono may still fail while the program's windows go down at exit: the child says
+            ' itself when the test has passed.
+            Assert.True(output.Result.Contains(Passed), errors.Result & output.Result)
         Finally
             If device IsNot Nothing Then
                 device.Kill()
@@ -65,6 +68,8 @@ Public Module Harness
         Dim type As Type = GetType(Harness).Assembly.GetType(args(0))
         Try
             type.GetMethod(args(1)).Invoke(Activator.CreateInstance(type), Nothing)
+            Console.WriteLine(Passed)
+            Console.Out.Flush()
             Environment.Exit(0)
         Catch ex As TargetInvocationException
             Console.Error.WriteLine(ex.InnerException.ToString())
