@@ -10,6 +10,13 @@ Public Class Form_policy
     End Sub
 
     Private Sub Form_policy_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono resolves bs's member while DataDataSetBindingSource, set later in
+        ' InitializeComponent, has no data set yet; naming the member again binds the policy table,
+        ' and the grid, bound already, is bound to it again.
+        Me.bs.DataMember = ""
+        Me.bs.DataMember = "policy"
+        Me.DataGridView1.DataSource = Nothing
+        Me.DataGridView1.DataSource = Me.bs
         Me.LogTableAdapter.Fill(Me.DataDataSet.log)
         Me.PolicyTableAdapter.Fill(Me.DataDataSet.policy)
         getpolicy()
@@ -178,7 +185,7 @@ Public Class Form_policy
 
                 ' Spaces are removed on both sides, and this is a substring match. So "route-map a
                 ' permit  5" also matches an existing "route-map a permit 50".
-                If line.Replace(" ", "").ToLower.Contains(writestr.Replace(" ", "")) Then
+                If line.Replace(" ", "").ToLower.Contains(writestr.Replace(" ", "").ToLower) Then
                     MsgBox("已存在相同语句。")
                     Me.Cursor = Cursors.Arrow
                     Label13.Visible = False

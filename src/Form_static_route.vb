@@ -25,6 +25,7 @@ Public Class Form_static_route
         getstaticroute()
 
         Label1.Text = "设备IP:" & My.Settings.lasthost
+        DataGridView1.ContextMenuStrip = ContextMenuStrip1
 
 
         Dim fullversion As Boolean
@@ -988,7 +989,6 @@ Public Class Form_static_route
         stbuf = ""
 
         Dim dgr As DataGridViewRow
-        Me.bs.MoveFirst()
         For Each dgr In Me.DataGridView1.SelectedRows
             stbuf = stbuf & dgr.Cells(0).Value & (Chr(13) + Chr(10))
         Next

@@ -400,6 +400,10 @@ Public Class popupform
         My.Computer.FileSystem.WriteAllText(System.Windows.Forms.Application.StartupPath + "\log.txt", rz, True)
     End Sub
 
+    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+        Button1.PerformClick()
+    End Sub
+
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Me.Close()
     End Sub

@@ -8,6 +8,7 @@ Imports System.Threading
 ''' </summary>
 Public Module Ui
     Private anchor As Form
+    Private failure As Exception
 
     ''' <summary>
     ''' Starts the program through its entry point and returns its login window.
@@ -62,7 +63,14 @@ Public Module Ui
     ''' Starts a on the UI thread without waiting: for a click that opens a modal window.
     ''' </summary>
     Public Sub Post(ByVal a As Action)
-        anchor.BeginInvoke(a)
+        anchor.BeginInvoke(Sub()
+                               Try
+                                   a()
+                               Catch ex As Exception
+                                   failure = ex
+                                   Console.Error.WriteLine(ex.ToString())
+                               End Try
+                           End Sub)
     End Sub
 
     ''' <summary>
@@ -71,8 +79,9 @@ Public Module Ui
     Public Function WaitFor(Of T)(ByVal f As Func(Of T), Optional ByVal seconds As Integer = 60) As T
         Dim deadline As Date = Now.AddSeconds(seconds)
         Do
-            Dim failure As String = [Do](Function() Application.OpenForms.OfType(Of ThreadExceptionDialog)().Select(Function(d) AllText(d)).FirstOrDefault())
-            If failure IsNot Nothing Then Throw New Exception("the program failed: " & failure)
+            If failure IsNot Nothing Then Throw New Exception("the program failed", failure)
+            Dim dialog As String = [Do](Function() Application.OpenForms.OfType(Of ThreadExceptionDialog)().Select(Function(d) AllText(d)).FirstOrDefault())
+            If dialog IsNot Nothing Then Throw New Exception("the program failed: " & dialog)
             Dim result As T = [Do](f)
             If result IsNot Nothing AndAlso Not result.Equals(False) Then Return result
             If Now > deadline Then Throw New TimeoutException("waited in vain for " & f.Method.Name)
