@@ -31,7 +31,8 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' Logs in and returns the main window.
+    ''' Logs in and returns the main window once its Load has read the saved files (the parsers
+    ''' let other clicks in while they read).
     ''' </summary>
     Public Function Login(Optional ByVal user As String = "admin", Optional ByVal password As String = "admin") As Form1
         Dim form As LoginForm2 = StartProgram()
@@ -40,7 +41,7 @@ Public Module Ui
                  form.PasswordTextBox.Text = password
                  form.OK.PerformClick()
              End Sub)
-        Return WaitFor(Function() Application.OpenForms.OfType(Of Form1)().FirstOrDefault(Function(f) f.Visible))
+        Return WaitFor(Function() If(kaishi_total, Application.OpenForms.OfType(Of Form1)().FirstOrDefault(Function(f) f.Visible), Nothing))
     End Function
 
     ''' <summary>
