@@ -29,6 +29,14 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub Cancel_ends_the_program()
+        If Spawned() Then Return
+        Dim form As LoginForm2 = StartProgram()
+        Ui.Post(Sub() form.Cancel.PerformClick())
+        Assert.True(Ended())
+    End Sub
+
+    <Fact>
     Public Sub A_user_added_in_user_management_can_log_in()
         If Spawned() Then Return
         Dim main As Form1 = Login()

@@ -8,16 +8,17 @@ Imports System.Threading
 ''' </summary>
 Public Module Ui
     Private anchor As Form
+    Private program As Thread
     Private failure As Exception
 
     ''' <summary>
     ''' Starts the program through its entry point and returns its login window.
     ''' </summary>
     Public Function StartProgram() As LoginForm2
-        Dim main As New Thread(Sub() GetType(LoginForm2).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
-        main.SetApartmentState(ApartmentState.STA)
-        main.IsBackground = True
-        main.Start()
+        program = New Thread(Sub() GetType(LoginForm2).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+        program.SetApartmentState(ApartmentState.STA)
+        program.IsBackground = True
+        program.Start()
         Dim deadline As Date = Now.AddSeconds(60)
         Do While anchor Is Nothing
             If Now > deadline Then Throw New TimeoutException("the login window did not open")
@@ -28,6 +29,13 @@ Public Module Ui
             End Try
         Loop
         Return DirectCast(anchor, LoginForm2)
+    End Function
+
+    ''' <summary>
+    ''' Whether the program's Main has returned.
+    ''' </summary>
+    Public Function Ended(Optional ByVal seconds As Integer = 30) As Boolean
+        Return program.Join(seconds * 1000)
     End Function
 
     ''' <summary>
