@@ -26,16 +26,10 @@ Public Class RouteTests
               End Sub)
     End Sub
 
-    Private Shared Function Ready() As Form1
-        Dim main As Form1 = DeviceTests.Connected()
-        WaitFor(Function() Not main.BackgroundWorker1.IsBusy, 30)
-        Return main
-    End Function
-
     <Fact>
     Public Sub Static_route_is_added_and_the_route_view_follows()
         If Spawned(router:=True) Then Return
-        Dim main As Form1 = Ready()
+        Dim main As Form1 = WriteTests.ReadyToWrite()
         Dim dialog As Form_static_route = StaticRoutes(main)
         Assert.Equal({"ip route 192.168.5.0 255.255.255.0 10.0.0.2"}, Routes(dialog))
         Ui.Do(Sub()
@@ -55,7 +49,7 @@ Public Class RouteTests
     <Fact>
     Public Sub Selected_static_route_is_deleted()
         If Spawned(router:=True) Then Return
-        Dim dialog As Form_static_route = StaticRoutes(Ready())
+        Dim dialog As Form_static_route = StaticRoutes(WriteTests.ReadyToWrite())
         SelectRoute(dialog, "192.168.5.0")
         Ui.Post(Sub() dialog.ToolStripMenuItem2.PerformClick())
         WaitFor(Function() File.Exists(Beside("log.txt")))
@@ -66,7 +60,7 @@ Public Class RouteTests
     <Fact>
     Public Sub Static_routes_are_imported_from_a_text_file()
         If Spawned(router:=True) Then Return
-        Dim dialog As Form_static_route = StaticRoutes(Ready())
+        Dim dialog As Form_static_route = StaticRoutes(WriteTests.ReadyToWrite())
         Dim list As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
         File.WriteAllText(list, "ip route 10.7.7.0 255.255.255.0 10.0.0.2" & vbCrLf & "not a route" & vbCrLf & "ip route 10.6.6.0 255.255.255.0 10.0.0.2" & vbCrLf)
         Ui.Post(Sub() dialog.Button4.PerformClick())
@@ -111,7 +105,7 @@ Public Class RouteTests
     <Fact>
     Public Sub Policy_route_is_added()
         If Spawned(router:=True) Then Return
-        Dim dialog As Form_policy = Policies(Ready())
+        Dim dialog As Form_policy = Policies(WriteTests.ReadyToWrite())
         Ui.Do(Sub()
                   dialog.Button2.PerformClick()
                   dialog.TextBox1.Text = "PBR2"
@@ -151,7 +145,7 @@ Public Class RouteTests
     <Fact>
     Public Sub Policy_entry_is_edited_and_written()
         If Spawned(router:=True) Then Return
-        Dim popup As popupform = EditPbr1(Policies(Ready()))
+        Dim popup As popupform = EditPbr1(Policies(WriteTests.ReadyToWrite()))
         Ui.Do(Sub()
                   popup.Button1.PerformClick()
                   Assert.Equal("当前节点：route-map PBR1 permit 10", popup.Label1.Text)
@@ -166,7 +160,7 @@ Public Class RouteTests
     <Fact>
     Public Sub Policy_entry_is_deleted()
         If Spawned(router:=True) Then Return
-        Dim dialog As Form_policy = Policies(Ready())
+        Dim dialog As Form_policy = Policies(WriteTests.ReadyToWrite())
         Dim popup As popupform = EditPbr1(dialog)
         Ui.Post(Sub() popup.Button2.PerformClick())
         WaitFor(Function() File.Exists(Beside("log.txt")))

@@ -21,7 +21,7 @@ Public Class WriteTests
     ''' <summary>
     ''' Logs in, connects, and waits out BackgroundWorker1's 10 seconds, after which a write is taken.
     ''' </summary>
-    Private Shared Function ReadyToWrite() As Form1
+    Public Shared Function ReadyToWrite() As Form1
         Dim main As Form1 = DeviceTests.Connected()
         WaitFor(Function() Not main.BackgroundWorker1.IsBusy, 30)
         Return main
