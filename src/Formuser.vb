@@ -6,6 +6,9 @@ Public Class Formuser
 
     Private Sub Formuser_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.UserTableAdapter.Fill(Me.DataDataSet.user)
+        ' Bound once the rows are in: Mono's grid, bound to the empty table, draws the first
+        ' filled row as its new row.
+        Me.DataGridView1.DataSource = Me.bsuser
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

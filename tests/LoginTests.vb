@@ -40,27 +40,40 @@ Public Class LoginTests
     Public Sub A_user_added_in_user_management_can_log_in()
         If Spawned() Then Return
         Dim main As Form1 = Login()
-        Ui.Post(Sub() main.用户管理ToolStripMenuItem.PerformClick())
+        Ui.Post(Sub()
+                    main.btnuser.ShowDropDown()
+                    main.用户管理ToolStripMenuItem.PerformClick()
+                End Sub)
         Dim users As Formuser = WaitForForm(Of Formuser)()
         Ui.Do(Sub()
-                  Dim row As DataRowView = DirectCast(users.bsuser.AddNew(), DataRowView)
-                  row("username") = "operator"
-                  row("password") = "op123"
-                  row("readon") = False
-                  row.EndEdit()
+                  Dim grid As DataGridView = users.DataGridView1
+                  Assert.Equal({"admin", "admin", "True", "True"}, grid.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))
+                  Assert.Equal(1, grid.NewRowIndex)
+                  ' Typed on the grid's new row, as a user types.
+                  grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells(0)
+                  For Each text As String In {"operator", "op123"}
+                      grid.BeginEdit(True)
+                      grid.EditingControl.Text = text
+                      grid.EndEdit()
+                      grid.CurrentCell = grid.CurrentRow.Cells(1)
+                  Next
                   users.Button2.PerformClick()
                   users.Button3.PerformClick()
               End Sub)
-        Ui.Do(Sub()
-                  Dim again As New LoginForm2
-                  again.Show()
-                  again.UsernameTextBox.Text = "operator"
-                  again.PasswordTextBox.Text = "op123"
-                  again.OK.PerformClick()
-              End Sub)
-        Assert.Equal("operator", usernow)
-        Assert.False(readon)
-        Assert.False(role_admin)
+        Dim data As New DataSet
+        data.ReadXml(Path.Combine(Application.StartupPath, "data.xml"))
+        Assert.Equal({"admin", "operator"}, data.Tables("user").Select().Select(Function(r) CStr(r("username"))))
+        For Each user As String() In {New String() {"operator", "op123"}, New String() {"admin", "admin"}}
+            Ui.Do(Sub()
+                      Dim again As New LoginForm2
+                      again.Show()
+                      again.UsernameTextBox.Text = user(0)
+                      again.PasswordTextBox.Text = user(1)
+                      again.OK.PerformClick()
+                  End Sub)
+            Assert.Equal(user(0), usernow)
+            Assert.Equal(user(0) = "admin", readon And role_admin)
+        Next
     End Sub
 
     <Fact>
