@@ -320,7 +320,7 @@ Partial Public Class Form1
                 a &= vbCr
 
             End If
-            DataGridView3.Rows.Remove(r)
+            bsacl.RemoveAt(r.Index)
         Next
         If constr = "" Then MsgBox("请重新建立连接。") : Exit Sub
 
