@@ -339,6 +339,7 @@ Partial Class  Form1
         '
         'TextBox2
         '
+        Me.TextBox2.CausesValidation = False
         Me.TextBox2.Location = New System.Drawing.Point(301, 671)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(212, 21)

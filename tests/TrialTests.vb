@@ -1,6 +1,6 @@
 ''' <summary>
-''' Registration and trial. The trial files are the test's own (see Harness); no test closes the
-''' main window, whose closing counts a use.
+''' Registration and trial. The trial files are the test's own (see Harness), so that a test may
+''' close the main window, whose closing counts a use.
 ''' </summary>
 Public Class TrialTests
 
@@ -52,5 +52,18 @@ Public Class TrialTests
         Dim main As Form1 = WaitForForm(Of Form1)()
         Assert.False(Ui.Do(Function() main.MenuStrip1.Enabled Or main.ToolStrip1.Enabled))
         Assert.True(shiyong)
+    End Sub
+
+    <Fact>
+    Public Sub Exit_ends_the_program_and_counts_one_use()
+        If Spawned() Then Return
+        Dim main As Form1 = Login()
+        Ui.Post(Sub()
+                    main.文件ToolStripMenuItem.ShowDropDown()
+                    main.退出ToolStripMenuItem.PerformClick()
+                End Sub)
+        Assert.True(Ended())
+        ' 98650 is 50 uses of 1973 each.
+        Assert.Equal(CStr(98650 - 1973), File.ReadAllText(Environment.SystemDirectory & "\vtelcis.dll"))
     End Sub
 End Class
