@@ -10,9 +10,9 @@ Public Class Form_static_route
 
     Private Sub Form_static_route_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        Me.Dispose()
-
         Form1.getiproute()
+
+        Me.Dispose()
 
 
     End Sub

@@ -42,7 +42,7 @@ Public Class LoginTests
         Dim main As Form1 = Login()
         Ui.Post(Sub()
                     main.btnuser.ShowDropDown()
-                    main.用户管理ToolStripMenuItem.PerformClick()
+                    Ui.Click(main.用户管理ToolStripMenuItem)
                 End Sub)
         Dim users As Formuser = WaitForForm(Of Formuser)()
         Ui.Do(Sub()

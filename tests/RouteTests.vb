@@ -47,6 +47,19 @@ Public Class RouteTests
     End Sub
 
     <Fact>
+    Public Sub Menus_open_after_the_static_route_window_has_closed()
+        If Spawned() Then Return
+        File.WriteAllText(Beside("txt_showiproute.txt"), "S    192.168.5.0/24 [1/0] via 10.0.0.2" & vbCrLf)
+        Dim main As Form1 = Login()
+        Dim dialog As Form_static_route = StaticRoutes(main)
+        Ui.Do(Sub() dialog.Button3.PerformClick())
+        Ui.Do(Sub() main.btnuser.ShowDropDown())
+        Ui.Post(Sub() Ui.Click(main.日志ToolStripMenuItem))
+        WaitForForm(Of Formlog)()
+        Assert.True(Ui.Do(Function() main.Visible And main.bsroute.Cast(Of DataRowView)().Single()("des") = "192.168.5.0"))
+    End Sub
+
+    <Fact>
     Public Sub Selected_static_route_is_deleted()
         If Spawned(router:=True) Then Return
         Dim dialog As Form_static_route = StaticRoutes(WriteTests.ReadyToWrite())

@@ -60,7 +60,7 @@ Public Class TrialTests
         Dim main As Form1 = Login()
         Ui.Post(Sub()
                     main.文件ToolStripMenuItem.ShowDropDown()
-                    main.退出ToolStripMenuItem.PerformClick()
+                    Ui.Click(main.退出ToolStripMenuItem)
                 End Sub)
         Assert.True(Ended())
         ' 98650 is 50 uses of 1973 each.

@@ -143,6 +143,16 @@ Public Module Ui
         Raise(grid, "OnCellContentClick", New DataGridViewCellEventArgs(column, row))
     End Sub
 
+    ''' <summary>
+    ''' A mouse click on a tool strip's item, moved onto, pressed and let go; to be run on the UI thread.
+    ''' </summary>
+    Public Sub Click(ByVal item As ToolStripItem)
+        Dim centre As Point = item.Bounds.Location + New Size(item.Bounds.Width \ 2, item.Bounds.Height \ 2)
+        For Each method As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(item.Owner, New Object() {New MouseEventArgs(MouseButtons.Left, 1, centre.X, centre.Y, 0)})
+        Next
+    End Sub
+
     Private Sub Raise(ByVal grid As DataGridView, ByVal method As String, ByVal e As EventArgs)
         GetType(DataGridView).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {e})
     End Sub
