@@ -119,6 +119,8 @@ Public Class WriteTests
                     add.Button1.PerformClick()
                 End Sub)
         Assert.Equal("存在该acl名称或编号。", Message())
+        ' The click that showed the message enables the button again once the message has closed.
+        WaitFor(Function() add.Button1.Enabled)
         Ui.Post(Sub()
                     add.RadioButton2.Checked = True
                     add.TextBox1.Text = "abc"
