@@ -40,17 +40,20 @@ Public Class LoginTests
     Public Sub A_user_added_in_user_management_can_log_in()
         If Spawned() Then Return
         Dim main As Form1 = Login()
-        Ui.Post(Sub()
-                    main.btnuser.ShowDropDown()
-                    Ui.Click(main.用户管理ToolStripMenuItem)
-                End Sub)
-        Dim users As Formuser = WaitForForm(Of Formuser)()
+        Dim open As Func(Of Formuser) = Function()
+                                            Ui.Post(Sub()
+                                                        main.btnuser.ShowDropDown()
+                                                        Ui.Click(main.用户管理ToolStripMenuItem)
+                                                    End Sub)
+                                            Return WaitForForm(Of Formuser)()
+                                        End Function
+        Dim users As Formuser = open()
         Ui.Do(Sub()
                   Dim grid As DataGridView = users.DataGridView1
                   Assert.Equal({"admin", "admin", "True", "True"}, grid.Rows(0).Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))
-                  Assert.Equal(1, grid.NewRowIndex)
-                  ' Typed on the grid's new row, as a user types.
-                  grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells(0)
+                  Assert.Equal({"admin", ""}, grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+                  ' Typed on the blank row, as a user types.
+                  grid.CurrentCell = grid.Rows(1).Cells(0)
                   For Each text As String In {"operator", "op123"}
                       grid.BeginEdit(True)
                       grid.EditingControl.Text = text
@@ -63,6 +66,10 @@ Public Class LoginTests
         Dim data As New DataSet
         data.ReadXml(Path.Combine(Application.StartupPath, "data.xml"))
         Assert.Equal({"admin", "operator"}, data.Tables("user").Select().Select(Function(r) CStr(r("username"))))
+        ' Shown again, the window lists both.
+        users = open()
+        Assert.Equal({"admin", "operator", ""}, Ui.Do(Function() users.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray()))
+        Ui.Do(Sub() users.Button3.PerformClick())
         For Each user As String() In {New String() {"operator", "op123"}, New String() {"admin", "admin"}}
             Ui.Do(Sub()
                       Dim again As New LoginForm2
@@ -74,6 +81,18 @@ Public Class LoginTests
             Assert.Equal(user(0), usernow)
             Assert.Equal(user(0) = "admin", readon And role_admin)
         Next
+        ' The user whose row is selected at its header is the one deleted.
+        users = open()
+        Ui.Do(Sub()
+                  users.DataGridView1.ClearSelection()
+                  users.DataGridView1.Rows(1).Selected = True
+                  users.Button1.PerformClick()
+                  users.Button2.PerformClick()
+                  users.Button3.PerformClick()
+              End Sub)
+        data = New DataSet
+        data.ReadXml(Path.Combine(Application.StartupPath, "data.xml"))
+        Assert.Equal({"admin"}, data.Tables("user").Select().Select(Function(r) CStr(r("username"))))
     End Sub
 
     <Fact>
