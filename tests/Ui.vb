@@ -149,12 +149,12 @@ Public Module Ui
     Public Sub Click(ByVal item As ToolStripItem)
         Dim centre As Point = item.Bounds.Location + New Size(item.Bounds.Width \ 2, item.Bounds.Height \ 2)
         For Each method As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
-            GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(item.Owner, New Object() {New MouseEventArgs(MouseButtons.Left, 1, centre.X, centre.Y, 0)})
+            Raise(item.Owner, method, New MouseEventArgs(MouseButtons.Left, 1, centre.X, centre.Y, 0))
         Next
     End Sub
 
-    Private Sub Raise(ByVal grid As DataGridView, ByVal method As String, ByVal e As EventArgs)
-        GetType(DataGridView).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, New Object() {e})
+    Private Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
+        control.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, New Object() {e})
     End Sub
 
     Private Function Field(ByVal target As Object, ByVal name As String) As Object
