@@ -72,6 +72,9 @@ Partial Public Class Form1
             returnmsg = returnmsg & sendmsg + vbCrLf
         Loop
         RichTextBox1.Text = returnmsg
+        ' The first exit ends the session and the second the shell, before the handle is closed.
+        myProcess.StandardInput.WriteLine("exit")
+        myProcess.StandardInput.WriteLine("exit")
         myProcess.Close()
     End Sub
 
@@ -145,6 +148,9 @@ Partial Public Class Form1
             returnmsg = returnmsg & sendmsg + vbCrLf
         Loop
         RichTextBox1.Text = returnmsg
+        ' The first exit ends the session and the second the shell, before the handle is closed.
+        myProcess.StandardInput.WriteLine("exit")
+        myProcess.StandardInput.WriteLine("exit")
         myProcess.Close()
     End Sub
 
@@ -343,16 +349,16 @@ Partial Public Class Form1
         Dim drv As DataRowView
         Dim r, l, y, l1 As Integer
         Dim s1, s2, s3 As String
-        If My.Computer.FileSystem.FileExists(Application.StartupPath & "temp.txt") Then
+        If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.txt") Then
 
-            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "temp.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
         End If
 
-        My.Computer.FileSystem.WriteAllText(Application.StartupPath + "temp.txt", Me.RichTextBox1.Text, True)
-        Dim sr As New System.IO.StreamReader(Application.StartupPath & "temp.txt")
+        My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\temp.txt", Me.RichTextBox1.Text, True)
+        Dim sr As New System.IO.StreamReader(Application.StartupPath & "\temp.txt")
         Do While (Not sr.EndOfStream)
             s1 = sr.ReadLine
-            If s1.Contains("ip route") Then
+            If s1.StartsWith("ip route ") Then
                 y = Len(s1)
                 r = 9
                 l = y - r
@@ -467,6 +473,9 @@ Partial Public Class Form1
             returnmsg = returnmsg & sendmsg + vbCrLf
         Loop
         RichTextBox1.Text = returnmsg
+        ' The first exit ends the session and the second the shell, before the handle is closed.
+        myProcess.StandardInput.WriteLine("exit")
+        myProcess.StandardInput.WriteLine("exit")
         myProcess.Close()
     End Sub
 

@@ -47,11 +47,12 @@ Partial Public Class Form1
             .StandardInput.WriteLine("hello_abc")
             Me.StaticrouTableAdapter.Fill(Me.DataDataSet.staticrou)
             ' The marker is matched without regard to case. If it never comes back, ReadLine keeps
-            ' waiting.
+            ' waiting; if the output ends without it, the session is closed and nothing is shown.
             Do Until rawdata.ToLower.Contains("hello_abc")
                 ' Lets the form repaint between lines while the output is being read.
                 Application.DoEvents()
                 rawdata = .StandardOutput.ReadLine
+                If rawdata Is Nothing Then .Close() : Exit Sub
                 If rawdata.ToLower.Contains("hello_abc") = False Then rawdata_sum = rawdata_sum + rawdata + vbCrLf
                 If rawdata.ToLower.Contains("subnetted") = True Then
                     pos = InStr(rawdata, " is", CompareMethod.Binary)
@@ -86,8 +87,8 @@ Partial Public Class Form1
                     End If
                 End If
                 If rawdata.ToLower.Contains(" via ") Then
-                    ' A line that does not fit this token layout stops at the failing step. The
-                    ' row already added keeps whatever columns were set before that.
+                    ' A line that does not fit this token layout stops at the failing step, and
+                    ' the row already added is taken back.
                     Try
                         Dim temp_rawdata As String
                         temp_rawdata = rawdata
@@ -95,6 +96,15 @@ Partial Public Class Form1
                         rawdata = temp_rawdata.Substring(0, pos - 1)
                         temp_rawdata = temp_rawdata.Substring(pos, Len(temp_rawdata) - pos)
                         temp_rawdata = temp_rawdata.TrimStart(" "c)
+                        ' A line that begins with a space, an equal-cost path under the route
+                        ' above, yields an empty type, so it is skipped before any row is added.
+                        If rawdata = "" Then Exit Try
+                        ' A two-part code such as "O IA" keeps its second part in the type.
+                        If Not Char.IsDigit(temp_rawdata, 0) Then
+                            pos = InStr(temp_rawdata, " ", CompareMethod.Binary)
+                            rawdata = rawdata & " " & temp_rawdata.Substring(0, pos - 1)
+                            temp_rawdata = temp_rawdata.Substring(pos).TrimStart(" "c)
+                        End If
                         Me.bsroute.AddNew()
                         Me.bsroute.MoveLast()
                         objdatarowview = Me.bsroute.Current
@@ -129,13 +139,15 @@ Partial Public Class Form1
                         End If
                         If temp_rawdata <> "" Then objdatarowview.Row("time") = temp_rawdata.Trim
                     Catch ex As Exception
+                        ' The row added for a line that does not fit is taken back.
+                        Me.bsroute.CancelEdit()
                     End Try
                 End If
             Loop
-            ' Drops everything before the echoed command, such as the login prompts. This assumes
-            ' the command text appears in the output.
+            ' Drops everything before the echoed command, such as the login prompts, when the
+            ' command text appears in the output.
             pos = InStr(rawdata_sum, "show ip route", CompareMethod.Binary)
-            rawdata_sum = rawdata_sum.Substring(pos - 1, Len(rawdata_sum) - pos + 1)
+            If pos > 0 Then rawdata_sum = rawdata_sum.Substring(pos - 1, Len(rawdata_sum) - pos + 1)
             RichTextBox1.Text = rawdata_sum
             .Close()
         End With
@@ -176,11 +188,12 @@ Partial Public Class Form1
             Do Until rawdata.ToLower.Contains("hello_abc")
                 Application.DoEvents()
                 rawdata = .StandardOutput.ReadLine
+                If rawdata Is Nothing Then .Close() : Exit Sub
                 If rawdata.ToLower.Contains("hello_abc") = False Then rawdata_sum = rawdata_sum + rawdata + vbCrLf
 
             Loop
             pos = InStr(rawdata_sum, "show running", CompareMethod.Binary)
-            rawdata_sum = rawdata_sum.Substring(pos - 1, Len(rawdata_sum) - pos + 1)
+            If pos > 0 Then rawdata_sum = rawdata_sum.Substring(pos - 1, Len(rawdata_sum) - pos + 1)
             RichTextBox1.Text = rawdata_sum
             .Close()
         End With
@@ -207,15 +220,15 @@ Partial Public Class Form1
         With myproce
             ' The stored table is loaded before any parsed rows are added.
             Me.StaticrouTableAdapter.Fill(Me.DataDataSet.staticrou)
-            If My.Computer.FileSystem.FileExists(Application.StartupPath & "temp.txt") Then
-                My.Computer.FileSystem.DeleteFile(Application.StartupPath & "temp.txt",
+            If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.txt") Then
+                My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.txt",
                                                   Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs,
                                                   Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin
                                                   )
             End If
             ' The box text is written to a file so it can be read back one line at a time.
-            My.Computer.FileSystem.WriteAllText(Application.StartupPath & "temp.txt", RichTextBox1.Text, False)
-            streamreader = New StreamReader(Application.StartupPath & "temp.txt")
+            My.Computer.FileSystem.WriteAllText(Application.StartupPath & "\temp.txt", RichTextBox1.Text, False)
+            streamreader = New StreamReader(Application.StartupPath & "\temp.txt")
             Do Until streamreader.EndOfStream
                 Application.DoEvents()
                 rawdata = streamreader.ReadLine
@@ -256,6 +269,15 @@ Partial Public Class Form1
                         rawdata = temp_rawdata.Substring(0, pos - 1)
                         temp_rawdata = temp_rawdata.Substring(pos, Len(temp_rawdata) - pos)
                         temp_rawdata = temp_rawdata.TrimStart(" "c)
+                        ' A line that begins with a space, an equal-cost path under the route
+                        ' above, yields an empty type, so it is skipped before any row is added.
+                        If rawdata = "" Then Exit Try
+                        ' A two-part code such as "O IA" keeps its second part in the type.
+                        If Not Char.IsDigit(temp_rawdata, 0) Then
+                            pos = InStr(temp_rawdata, " ", CompareMethod.Binary)
+                            rawdata = rawdata & " " & temp_rawdata.Substring(0, pos - 1)
+                            temp_rawdata = temp_rawdata.Substring(pos).TrimStart(" "c)
+                        End If
                         Me.bsroute.AddNew()
                         Me.bsroute.MoveLast()
                         objdatarowview = Me.bsroute.Current
@@ -288,6 +310,8 @@ Partial Public Class Form1
                         End If
                         If temp_rawdata <> "" Then objdatarowview.Row("time") = temp_rawdata.Trim
                     Catch ex As Exception
+                        ' The row added for a line that does not fit is taken back.
+                        Me.bsroute.CancelEdit()
                     End Try
                 End If
             Loop

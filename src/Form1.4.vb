@@ -110,9 +110,18 @@ Partial Public Class Form1
                         teltemp = temp.Substring(0, pos - 1)
                         temp = temp.Substring(pos, Len(temp) - pos)
                         temp = temp.TrimStart(" ")
+                        ' A line that begins with a space, an equal-cost path under the route
+                        ' above, yields an empty type, so it is skipped before any row is added.
+                        If teltemp = "" Then Exit Try
+                        ' A two-part code such as "O IA" keeps its second part in the type.
+                        If Not Char.IsDigit(temp, 0) Then
+                            pos = InStr(temp, " ")
+                            teltemp = teltemp & " " & temp.Substring(0, pos - 1)
+                            temp = temp.Substring(pos).TrimStart(" ")
+                        End If
 
                         ' The row is added before the fields are split. If a split fails, the
-                        ' inner Catch leaves that row partly filled.
+                        ' inner Catch takes that row back.
                         bsroute.AddNew()
                         bsroute.MoveLast()
                         drview = DirectCast(bsroute.Current, DataRowView)
@@ -156,7 +165,7 @@ Partial Public Class Form1
 
 
                     Catch ex As Exception
-
+                        bsroute.CancelEdit()
                     End Try
                 End If
 
@@ -172,7 +181,7 @@ Partial Public Class Form1
             success1 = True
             BackgroundWorker1.CancelAsync()
         Catch ex As Exception
-
+            p_Test.Close()
         End Try
     End Sub
 
@@ -283,6 +292,12 @@ Partial Public Class Form1
                     teltemp = temp.Substring(0, pos - 1)
                     temp = temp.Substring(pos, Len(temp) - pos)
                     temp = temp.TrimStart(" ")
+                    If teltemp = "" Then Exit Try
+                    If Not Char.IsDigit(temp, 0) Then
+                        pos = InStr(temp, " ")
+                        teltemp = teltemp & " " & temp.Substring(0, pos - 1)
+                        temp = temp.Substring(pos).TrimStart(" ")
+                    End If
 
                     bsroute.AddNew()
                     bsroute.MoveLast()
@@ -327,7 +342,7 @@ Partial Public Class Form1
 
 
                 Catch ex As Exception
-
+                    bsroute.CancelEdit()
                 End Try
             End If
 
@@ -438,9 +453,9 @@ Partial Public Class Form1
 
                 End If
 
-                If InStr(str, "description ") > 0 Then
-                    ' This expects one leading space. " description Uplink" is 13 chars before
-                    ' "Uplink".
+                If InStr(str, "description ") > 0 And start = True Then
+                    ' This expects one leading space, inside an interface block. " description
+                    ' Uplink" is 13 chars before "Uplink".
                     drview.Row("description") = str.Substring(13, Len(str) - 13)
 
 

@@ -29,9 +29,9 @@ Partial Public Class Form1
         timeout1 = False
 
         Try
+            Environment.CurrentDirectory = Application.StartupPath
             p_Test.Start()
             BackgroundWorker1.RunWorkerAsync()
-            Environment.CurrentDirectory = Application.StartupPath
             p_Test.StandardInput.WriteLine(constr)
             ' Zero length turns off paging, so the output arrives without pauses for a keypress.
             p_Test.StandardInput.WriteLine("terminal length  0")
@@ -91,6 +91,12 @@ Partial Public Class Form1
                         ' A line that begins with a space yields an empty type, so it is skipped
                         ' before any row is added.
                         If str = "" Then Exit Try
+                        ' A two-part code such as "O IA" keeps its second part in the type.
+                        If Not Char.IsDigit(subStr, 0) Then
+                            result = InStr(subStr, " ")
+                            str = str & " " & subStr.Substring(0, result - 1)
+                            subStr = subStr.Substring(result).TrimStart(" ")
+                        End If
 
                         bsroute.AddNew()
                         bsroute.MoveLast()
@@ -132,7 +138,8 @@ Partial Public Class Form1
                         End If
 
                     Catch ex As Exception
-
+                        ' The row added for a line that does not fit is taken back.
+                        bsroute.CancelEdit()
                     End Try
 
                 End If
@@ -148,6 +155,8 @@ Partial Public Class Form1
             BackgroundWorker1.CancelAsync()
         Catch ex As Exception
             BackgroundWorker1.CancelAsync()
+            If Not p_Test.HasExited Then p_Test.Kill()
+            MsgBox("连接失败，请重新建立连接")
             Exit Sub
 
 
@@ -194,11 +203,9 @@ Partial Public Class Form1
             success1 = False
             timeout1 = False
 
-            p_Test.Start()
-
             Try
                 ' RunWorkerAsync throws while the previous run is still busy, so the user is asked
-                ' to retry.
+                ' to retry, before cmd.exe is started.
                 BackgroundWorker1.RunWorkerAsync()
             Catch ex As Exception
                 MsgBox("系统写入间隔时间过短，请5秒后重试。")
@@ -206,6 +213,7 @@ Partial Public Class Form1
                 Timer1.Enabled = True
                 Exit Sub
             End Try
+            p_Test.Start()
 
             Environment.CurrentDirectory = Application.StartupPath
             p_Test.StandardInput.WriteLine(constr1)
@@ -302,6 +310,10 @@ Partial Public Class Form1
             Do While Not str.ToLower.Contains("hello_dalvezo_show ip route")
                 Application.DoEvents()
                 If timeout1 = True Then
+                    MsgBox("超时失败！")
+                    constr = ""
+                    BackgroundWorker1.CancelAsync()
+                    Timer1.Enabled = True
                     Exit Sub
                 End If
                 str = p_Test.StandardOutput.ReadLine
@@ -431,8 +443,9 @@ Partial Public Class Form1
             getarp()
 
         Catch ex As Exception
-            ' cmd.exe and plink are stopped only if they are still running. A failure to update
-            ' the status text is ignored.
+            ' Such as the session ending before its marker, when ReadLine gives Nothing. cmd.exe
+            ' and plink are stopped only if they are still running. A failure to update the
+            ' status text is ignored.
             If Not p_Test.HasExited Then
                 p_Test.Kill()
 
@@ -445,6 +458,10 @@ Partial Public Class Form1
             End If
 
 
+            MsgBox("连接失败，请重新建立连接")
+            constr = ""
+            BackgroundWorker1.CancelAsync()
+            Timer1.Enabled = True
             Exit Sub
         End Try
 
@@ -458,7 +475,7 @@ Partial Public Class Form1
         RichTextBox1.Text = ""
         ' Mono's DeleteFile fails when asked for the recycle bin, as Button10_Click asks for its
         ' scratch file; so that file is deleted here first.
-        If My.Computer.FileSystem.FileExists(Application.StartupPath & "temp.txt") Then My.Computer.FileSystem.DeleteFile(Application.StartupPath & "temp.txt")
+        If My.Computer.FileSystem.FileExists(Application.StartupPath & "\temp.txt") Then My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\temp.txt")
         If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showiproute.txt") Then
             RichTextBox1.Text = My.Computer.FileSystem.ReadAllText(Application.StartupPath + "\txt_showiproute.txt")
         End If

@@ -28,7 +28,7 @@ Partial Public Class Form1
             ' connection, so the change is refused.
             If current_int = buzzy_int Then
                 MsgBox("该端口为telnet通信端口，修改设置会断开当前链接，因此禁止修改。")
-                dv_int.Row("stat_boo") = True
+                dv_int.Row("admin_boo") = Formerstate
                 Exit Sub
             End If
             If constr = "" Then MsgBox("请重新建立连接。") : Exit Sub
@@ -46,10 +46,10 @@ Partial Public Class Form1
             ' timeout1.
             success1 = False
             timeout1 = False
-            p_Test.Start()
             Try
                 ' RunWorkerAsync throws while the worker is still busy. This allows only one
-                ' device operation at a time, and the user is asked to retry.
+                ' device operation at a time, and the user is asked to retry before cmd.exe is
+                ' started.
                 BackgroundWorker1.RunWorkerAsync()
             Catch ex As Exception
                 MsgBox("系统写入间隔时间过短，请5秒后重试。")
@@ -57,6 +57,7 @@ Partial Public Class Form1
                 Me.Cursor = Cursors.Arrow
                 Exit Sub
             End Try
+            p_Test.Start()
 
             ' The address logged is whichever one the resolver lists first for the local host,
             ' which may be IPv6.
@@ -100,13 +101,15 @@ Partial Public Class Form1
 
                 tmline1 = p_Test.StandardOutput.ReadLine()
 
-                If timeout1 = True Then
+                ' The output ends without the marker when the session is gone.
+                If timeout1 = True Or tmline1 Is Nothing Then
 
                     MsgBox("连接超时失败,请重新建立连接。")
                     constr = ""
                     BackgroundWorker1.CancelAsync()
                     Me.Cursor = Cursors.Arrow
-                    dv_int.Row("stat_boo") = Formerstate
+                    dv_int.Row("admin_boo") = Formerstate
+                    p_Test.Close()
                     Exit Sub
                 End If
             End While
@@ -195,8 +198,10 @@ Partial Public Class Form1
         ' without a unicast address, a non-IPv4 address, or no matching route.
         On Error Resume Next
         Dim nas As NetworkInterface() = NetworkInterface.GetAllNetworkInterfaces
-        ' Only the first unicast address of the first network interface is used.
-        ip_add_str = nas(0).GetIPProperties.UnicastAddresses(0).Address.ToString
+        ' Only the first IPv4 unicast address of the first network interface is used.
+        For Each u As UnicastIPAddressInformation In nas(0).GetIPProperties.UnicastAddresses
+            If u.Address.AddressFamily = Sockets.AddressFamily.InterNetwork Then ip_add_str = u.Address.ToString : Exit For
+        Next
 
 
         ' InStr is 1-based, so InStr - 1 is the length of the first octet, and Substring(InStr)
@@ -216,8 +221,11 @@ Partial Public Class Form1
             Dim route_erjin As String = erjin(dvrow.Row("des"))
             ' Rows are walked in the binding source's current order, and the first row whose
             ' leading mask bits match wins. A mask of "/24" is trimmed to 24, so the first 24
-            ' characters of both bit strings are compared.
-            If address_erjin.Substring(0, dvrow.Row("mask").ToString.Trim("/")) = route_erjin.Substring(0, dvrow.Row("mask").ToString.Trim("/")) Then
+            ' characters of both bit strings are compared. A row that fails to compare does not
+            ' match.
+            Dim match As Boolean = False
+            match = address_erjin.Substring(0, dvrow.Row("mask").ToString.Trim("/")) = route_erjin.Substring(0, dvrow.Row("mask").ToString.Trim("/"))
+            If match Then
                 next_str = dvrow.Row("next")
                 Exit For
             End If
@@ -299,6 +307,17 @@ Partial Public Class Form1
         If MsgBox("确定删除该条acl吗？", MsgBoxStyle.YesNo, "删除") = MsgBoxResult.No Then
             Exit Sub
         End If
+        If constr = "" Then MsgBox("请重新建立连接。") : Exit Sub
+        Try
+            ' The same busy check is used here, and it runs before cmd.exe is started and before
+            ' the row is taken off the grid.
+            BackgroundWorker1.RunWorkerAsync()
+        Catch ex As Exception
+            MsgBox("系统写入间隔时间过短，请5秒后重试。")
+            Me.Cursor = Cursors.Arrow
+            Exit Sub
+
+        End Try
         For Each r As DataGridViewRow In Me.DataGridView3.SelectedRows
             If r.Cells(2).Value = True Then
                 ' When cell 2 is True, both the standard and the extended named form are removed.
@@ -322,7 +341,6 @@ Partial Public Class Form1
             End If
             bsacl.RemoveAt(r.Index)
         Next
-        If constr = "" Then MsgBox("请重新建立连接。") : Exit Sub
 
 
         Me.Cursor = Cursors.AppStarting
@@ -339,16 +357,6 @@ Partial Public Class Form1
         p_Test.StartInfo.RedirectStandardError = True
         p_Test.StartInfo.CreateNoWindow = True
         Environment.CurrentDirectory = Application.StartupPath
-        Try
-            ' The same busy check is used here, and it runs before cmd.exe is started.
-            BackgroundWorker1.RunWorkerAsync()
-        Catch ex As Exception
-            MsgBox("系统写入间隔时间过短，请5秒后重试。")
-            Me.Cursor = Cursors.Arrow
-            Exit Sub
-
-        End Try
-
 
 
 
@@ -382,6 +390,8 @@ Partial Public Class Form1
                 constr = ""
                 BackgroundWorker1.CancelAsync()
                 Me.Cursor = Cursors.Arrow
+                Label13.Visible = False
+                p_Test.Close()
                 Exit Sub
             End If
         End While

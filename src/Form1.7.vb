@@ -65,7 +65,7 @@ Partial Public Class Form1
 
         ' Only rows for this host and the current user remain, so after MoveFirst the current row
         ' holds the saved login for that pair.
-        Me.bshistory.Filter = "host =  '" & ComboBox1.Text & "'  and usernow = '" & usernow & "'"
+        Me.bshistory.Filter = "host =  '" & Replace(ComboBox1.Text, "'", "''") & "'  and usernow = '" & Replace(usernow, "'", "''") & "'"
 
         Me.bshistory.MoveFirst()
         Dim dvh As DataRowView = DirectCast(Me.bshistory.Current, DataRowView)

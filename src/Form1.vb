@@ -31,11 +31,16 @@ Partial Public Class Form1
         p.StandardInput.Write("<enable password>" & Environment.NewLine)
 
         p.StandardInput.Write("sh run" & Environment.NewLine)
+        ' The first exit ends the telnet session and the second the shell, so that its output
+        ' stream reaches its end.
+        p.StandardInput.Write("exit" & Environment.NewLine)
+        p.StandardInput.Write("exit" & Environment.NewLine)
 
         ' ReadToEnd blocks the UI thread until the shell closes its output stream, and only then
         ' shows the whole session at once.
         Dim result As String = p.StandardOutput.ReadToEnd
         MsgBox(result)
+        p.Close()
 
     End Sub
 
@@ -64,7 +69,7 @@ Partial Public Class Form1
         input.Write("exit" & Environment.NewLine)
 
         Dim outstr As String = output.ReadToEnd
-        If output.ReadToEnd.Contains("password") Then           'Check if username/password are requested
+        If outstr.Contains("password") Then           'Check if username/password are requested
             input.Write("<here i put the username>" & Environment.NewLine)
             input.Write("<here i put the password>" & Environment.NewLine)
         Else
@@ -92,7 +97,7 @@ Partial Public Class Form1
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The -batch switch stops plink from waiting on an interactive prompt, and the piped y is
         ' fed to its standard input.
-        Dim command As String = "echo y |plink  -batch -ssh -l  -pw <password> 10.20.10.1 df -m "
+        Dim command As String = "echo y |plink  -batch -ssh -l <username> -pw <password> 10.20.10.1 df -m "
         Dim proc As New Process
         proc.StartInfo.FileName = "cmd.exe"
         proc.StartInfo.UseShellExecute = False

@@ -35,6 +35,7 @@ Public Class Form_policy
 
     '获取并填充策略路由。
     Sub getpolicy()
+        Dim sr As StreamReader = Nothing
 
         Try
             ' ClearBeforeFill is True, so this empties the rows added by an earlier scan before
@@ -43,7 +44,6 @@ Public Class Form_policy
             If My.Computer.FileSystem.FileExists(Application.StartupPath & "\txt_showrunning.txt") = False Then
                 Exit Sub
             End If
-            Dim sr As StreamReader
             sr = New StreamReader(Application.StartupPath & "\txt_showrunning.txt")
             Dim room As String = ""
 
@@ -67,7 +67,7 @@ Public Class Form_policy
                     room = room.Trim()
                     ' The name runs up to the first space. For example, "route-map PBR1 permit 10"
                     ' gives "PBR1". A line with no space after the name makes Substring throw, and
-                    ' the outer Catch then ends the scan quietly.
+                    ' the outer Catch then closes the file and ends the scan quietly.
                     room = room.Substring(0, InStr(room, " ") - 1)
                     ' Only consecutive lines of the same map share a row. A name that comes back
                     ' after a different map starts a new row.
@@ -108,7 +108,7 @@ Public Class Form_policy
             sr.Close()
 
         Catch ex As Exception
-
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
 
@@ -214,14 +214,11 @@ Public Class Form_policy
         System.Environment.CurrentDirectory = Application.StartupPath
         success1 = False
         timeout1 = False
-        p_Test.Start()
-
-        p_Test.StandardInput.WriteLine(constr)
         '启动检测连接标记
 
         Try
             ' RunWorkerAsync throws while the worker is still busy. The write then stops before
-            ' any configuration command is sent.
+            ' the shell is started.
             Form1.BackgroundWorker1.RunWorkerAsync()
         Catch ex As Exception
             MsgBox("系统写入间隔时间过短，请5秒后重试。")
@@ -229,6 +226,9 @@ Public Class Form_policy
             Me.Cursor = Cursors.Arrow
             Exit Sub
         End Try
+        p_Test.Start()
+
+        p_Test.StandardInput.WriteLine(constr)
 
         Dim response1 As String = ""
         ' The second command exists only so its text shows up in the output. Every line read
@@ -238,7 +238,8 @@ Public Class Form_policy
         Do While response1.ToLower.Contains("hello_dalvezo_version") = False
             System.Windows.Forms.Application.DoEvents()
             response1 = p_Test.StandardOutput.ReadLine
-            If timeout1 = True Then
+            ' The output ends without the marker when the session is gone.
+            If timeout1 = True Or response1 Is Nothing Then
 
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
@@ -258,6 +259,14 @@ Public Class Form_policy
         Do While response1.ToLower.Contains("hello_dalvezo_sh_running") = False
             System.Windows.Forms.Application.DoEvents()
             response1 = p_Test.StandardOutput.ReadLine
+            If response1 Is Nothing Then
+                MsgBox("连接失败，请重新建立连接")
+                constr = ""
+                Me.Cursor = Cursors.Arrow
+                Label13.Visible = False
+                p_Test.Close()
+                Exit Sub
+            End If
         Loop
 
         ' This turns off paging, so the whole configuration arrives without waiting for a key
@@ -270,6 +279,14 @@ Public Class Form_policy
         Do While response2.ToLower.Contains("hello_dalvezo_show_running_end") = False
             System.Windows.Forms.Application.DoEvents()
             response2 = p_Test.StandardOutput.ReadLine
+            If response2 Is Nothing Then
+                MsgBox("连接失败，请重新建立连接")
+                constr = ""
+                Me.Cursor = Cursors.Arrow
+                Label13.Visible = False
+                p_Test.Close()
+                Exit Sub
+            End If
             ' Each line is appended before the loop test, so the saved file ends with the line
             ' holding "hello_dalvezo_show_running_end". getpolicy stops reading only at a line
             ' containing "hello_dalvezo", so it relies on this closing line.

@@ -249,7 +249,6 @@ Public Class Form_static_route
 
 
         Environment.CurrentDirectory = System.Windows.Forms.Application.StartupPath
-        p_Test.Start()
         rz = "日期：" & Strings.Format(Now, "yyyy-MM-dd HH:mm:ss") & "  "
         rz = rz & "登录用户：" & usernow & "  " & "登录用户IP：" & Dns.GetHostEntry(Dns.GetHostName).AddressList(0).ToString & "  "
         rz = rz & "登录主机：" & hostip & "  "
@@ -257,7 +256,6 @@ Public Class Form_static_route
         rz = rz & "conf t" + vbCrLf
         rz = rz & tbuz + vbCrLf
 
-        p_Test.StandardInput.WriteLine(constr)
         Try
             Form1.BackgroundWorker1.RunWorkerAsync()
         Catch ex As Exception
@@ -266,6 +264,8 @@ Public Class Form_static_route
             Label13.Visible = False
             Exit Sub
         End Try
+        p_Test.Start()
+        p_Test.StandardInput.WriteLine(constr)
         Dim srs As String
         srs = ""
         p_Test.StandardInput.Write("show version" & Chr(13))
@@ -274,12 +274,14 @@ Public Class Form_static_route
         While Not srs.ToLower.Contains("hello_dalvezo_version")
             Application.DoEvents()
             srs = p_Test.StandardOutput.ReadLine
-            If timeout1 = True Then
+            ' The output ends without the marker when the session is gone.
+            If timeout1 = True Or srs Is Nothing Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
                 Form1.BackgroundWorker1.CancelAsync()
                 Me.Cursor = Cursors.Arrow
                 Label13.Visible = False
+                p_Test.Close()
 
                 Exit Sub
             End If
@@ -325,6 +327,8 @@ Public Class Form_static_route
         srs = ""
 
         While Not srs.ToLower.Contains("hello_dalvezo")
+            ' The output may end without the marker when the session is gone.
+            If p_Test.StandardOutput.EndOfStream Then Exit While
             srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
         End While
 
@@ -424,9 +428,20 @@ Public Class Form_static_route
         srs = ""
 
         While Not srs.ToLower.Contains("hello_dalvezo")
+            ' The output may end without the marker when the session is gone.
+            If p_Test.StandardOutput.EndOfStream Then Exit While
             srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
         End While
 
+        ' Without a device prompt the session never reached the device: the saved routes are
+        ' shown again, without the one typed.
+        If Not srs.ToLower.Contains("#") Then
+            MsgBox("连接失败，请重新建立连接")
+            constr = ""
+            Me.SrouteTableAdapter.Fill(Me.DataDataSet.sroute)
+            getstaticroute()
+            Exit Sub
+        End If
         If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showrunning.txt") Then My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\txt_showrunning.txt")
         My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\txt_showrunning.txt", srs, False)
 
@@ -468,7 +483,7 @@ Public Class Form_static_route
 
     Private Sub text_cal()
         Dim vvvv, ggg As String
-        ggg = ComboBox1.Text.Substring(0, InStr(ComboBox1.Text, "/") - 1) + "  "
+        ggg = ComboBox1.Text.Substring(0, InStr(ComboBox1.Text & "/", "/") - 1) + "  "
 
 
         vvvv = "ip route  " + TextBox1.Text + "  " + ggg + TextBox2.Text + "  " + TextBox3.Text
@@ -492,7 +507,7 @@ Public Class Form_static_route
             Exit Sub
         End If
         Dim vvvv, ggg As String
-        ggg = ComboBox1.Text.Substring(0, InStr(ComboBox1.Text, "/") - 1) + "  "
+        ggg = ComboBox1.Text.Substring(0, InStr(ComboBox1.Text & "/", "/") - 1) + "  "
 
 
         vvvv = "ip route  " + TextBox1.Text + "  " + ggg + TextBox2.Text + "  " + TextBox3.Text
@@ -518,8 +533,6 @@ Public Class Form_static_route
 
         success1 = False
         timeout1 = False
-        p_Test.Start()
-        p_Test.StandardInput.WriteLine(constr)
         Try
             Form1.BackgroundWorker1.RunWorkerAsync()
         Catch ex As Exception
@@ -528,6 +541,8 @@ Public Class Form_static_route
             Label13.Visible = False
             Exit Sub
         End Try
+        p_Test.Start()
+        p_Test.StandardInput.WriteLine(constr)
         Dim srs As String
         srs = ""
         p_Test.StandardInput.Write("show version" & Chr(13))
@@ -536,12 +551,14 @@ Public Class Form_static_route
         While Not srs.ToLower.Contains("hello_dalvezo_version")
             Application.DoEvents()
             srs = p_Test.StandardOutput.ReadLine
-            If timeout1 = True Then
+            ' The output ends without the marker when the session is gone.
+            If timeout1 = True Or srs Is Nothing Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
                 Form1.BackgroundWorker1.CancelAsync()
                 Me.Cursor = Cursors.Arrow
                 Label13.Visible = False
+                p_Test.Close()
                 Exit Sub
             End If
         End While
@@ -583,6 +600,7 @@ Public Class Form_static_route
 
         While Not srs.ToLower.Contains("hello_dalvezo")
             Application.DoEvents()
+            If p_Test.StandardOutput.EndOfStream Then Exit While
             srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
         End While
 
@@ -626,6 +644,7 @@ Public Class Form_static_route
 
             While Not srs.ToLower.Contains("hello_dalvezo")
                 Application.DoEvents()
+                If p_Test.StandardOutput.EndOfStream Then Exit While
                 srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
             End While
 
@@ -782,7 +801,6 @@ Public Class Form_static_route
         p_Test.StartInfo.CreateNoWindow = True
         success1 = False
         timeout1 = False
-        p_Test.Start()
         Try
             Form1.BackgroundWorker1.RunWorkerAsync()
         Catch ex As Exception
@@ -791,6 +809,7 @@ Public Class Form_static_route
             Label13.Visible = False
             Exit Sub
         End Try
+        p_Test.Start()
         p_Test.StandardInput.WriteLine(constr)
         p_Test.StandardInput.Write("conf t" & Chr(13))
         p_Test.StandardInput.Write(tbuz & Chr(13))
@@ -807,6 +826,7 @@ Public Class Form_static_route
                 Form1.BackgroundWorker1.CancelAsync()
                 Me.Cursor = Cursors.Arrow
                 Label13.Visible = False
+                p_Test.Close()
 
                 Exit Sub
             End If
@@ -849,6 +869,7 @@ Public Class Form_static_route
                 Form1.BackgroundWorker1.CancelAsync()
                 Me.Cursor = Cursors.Arrow
                 Label13.Visible = False
+                p_Test.Close()
 
                 Exit Sub
             End If
@@ -895,6 +916,7 @@ Public Class Form_static_route
 
             While Not srs.ToLower.Contains("hello_dalvezo")
                 Application.DoEvents()
+                If p_Test.StandardOutput.EndOfStream Then Exit While
                 srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
             End While
 

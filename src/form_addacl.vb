@@ -27,6 +27,13 @@ Public Class form_addacl
             End If
             Form1.bsacl.MoveNext()
         Next
+        If RadioButton1.Checked = False And IsNumeric(TextBox1.Text) = False Then
+            MsgBox("非命名ACL名称只能是数字。")
+            Label13.Visible = False
+            Button1.Enabled = True
+            Me.Cursor = Cursors.Arrow
+            Exit Sub
+        End If
         rz = "日期：" & Format(Now(), "yyyy-MM-dd HH:mm:ss") & "  " & "登录用户：" & usernow & "  " & "登录用户IP：" & System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName).AddressList(0).ToString() & "  "
         rz = rz & "登录主机：" & hostip & "  "
         rz = rz & "操作命令：" & vbCrLf
@@ -47,8 +54,6 @@ Public Class form_addacl
         timeout1 = False
 
 
-        p_Test.Start()
-        p_Test.StandardInput.WriteLine(constr)
         Try
             Form1.BackgroundWorker1.RunWorkerAsync()
         Catch ex As Exception '不能连续操作，系统间隔的，防止点击过快，没有间隔导致混乱
@@ -58,6 +63,8 @@ Public Class form_addacl
             Me.Cursor = Cursors.Arrow
             Exit Sub
         End Try
+        p_Test.Start()
+        p_Test.StandardInput.WriteLine(constr)
 
         Dim readstring As String = ""
         p_Test.StandardInput.Write("show version" & vbCr) ''会出现分页，空格设计为全设为0.
@@ -69,13 +76,15 @@ Public Class form_addacl
             Application.DoEvents()
             readstring = p_Test.StandardOutput.ReadLine
 
-            If timeout1 = True Then
+            ' The output ends without the marker when the session is gone.
+            If timeout1 = True Or readstring Is Nothing Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
                 Form1.BackgroundWorker1.CancelAsync()
                 Me.Cursor = Cursors.Arrow
                 Button1.Enabled = True
                 Label13.Visible = False
+                p_Test.Close()
                 Exit Sub
             End If
         End While
@@ -96,13 +105,6 @@ Public Class form_addacl
             End If
             tcstring2 = tcstring1 & TextBox1.Text
         Else
-            If IsNumeric(TextBox1.Text) = False Then
-                MsgBox("非命名ACL名称只能是数字。")
-                Label13.Visible = False
-                Button1.Enabled = True
-                Me.Cursor = Cursors.Arrow
-                Exit Sub
-            End If
             ' Numbers 1 to 99 get the short form: "10" sends "access-list 10 permit  any", while
             ' "110" sends "access-list 110 permit  ip any any".
             If Val(TextBox1.Text) < 100 And Val(TextBox1.Text) > 0 Then
@@ -134,6 +136,15 @@ Public Class form_addacl
         While readstring.ToLower.Contains("hello_dalvezo_show_running_begin") = False  '（方法）
             Application.DoEvents()
             readstring = p_Test.StandardOutput.ReadLine
+            If readstring Is Nothing Then
+                MsgBox("连接失败，请重新建立连接")
+                constr = ""
+                Me.Cursor = Cursors.Arrow
+                Button1.Enabled = True
+                Label13.Visible = False
+                p_Test.Close()
+                Exit Sub
+            End If
 
         End While
 
@@ -153,6 +164,15 @@ Public Class form_addacl
         While o2.ToLower.Contains("hello_dalvezo_show_running_end") = False  '（方法）
             Application.DoEvents()
             o2 = p_Test.StandardOutput.ReadLine
+            If o2 Is Nothing Then
+                MsgBox("连接失败，请重新建立连接")
+                constr = ""
+                Me.Cursor = Cursors.Arrow
+                Button1.Enabled = True
+                Label13.Visible = False
+                p_Test.Close()
+                Exit Sub
+            End If
             readstring = readstring & o2 & vbCrLf
 
         End While

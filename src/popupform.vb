@@ -175,18 +175,15 @@ Public Class popupform
         System.Environment.CurrentDirectory = System.Windows.Forms.Application.StartupPath
         success1 = False
         timeout1 = False
-        p_Test.Start()
         rz = "日期：" + Format(Now, "yyyy-MM-dd HH:mm:ss") + "  "
         rz = rz + "登录用户：" + usernow + "  " + "登录用户IP：" + System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName()).AddressList(0).ToString() + "  "
         rz = rz + "登录主机：" + hostip + "  "
         rz = rz + "操作命令：" + Chr(13) + Chr(10)
         rz = rz + "conf t" + Chr(13) + Chr(10)
         rz = rz + "no " + currentnodetxt + Chr(13) + Chr(10)
-        ' constr opens the remote session from the shell.
-        p_Test.StandardInput.WriteLine(constr)
         Try
             ' RunWorkerAsync throws while the worker is still busy from a previous write, so that
-            ' case is shown as "retry later".
+            ' case is shown as "retry later", before the shell is started.
             Form1.BackgroundWorker1.RunWorkerAsync()
         Catch ex As Exception
             MsgBox("系统写入间隔时间过短，请5秒后重试。")
@@ -196,6 +193,9 @@ Public Class popupform
             Button3.Enabled = True
             Exit Sub
         End Try
+        p_Test.Start()
+        ' constr opens the remote session from the shell.
+        p_Test.StandardInput.WriteLine(constr)
 
 
         s = ""
@@ -207,7 +207,7 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_version"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
-            If timeout1 Then
+            If timeout1 Or s Is Nothing Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
                 Form1.BackgroundWorker1.CancelAsync()
@@ -240,7 +240,15 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_sh_running"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
-
+            If s Is Nothing Then
+                MsgBox("连接失败，请重新建立连接")
+                constr = ""
+                Me.Cursor = System.Windows.Forms.Cursors.Arrow
+                Label13.Visible = False
+                Button3.Enabled = True
+                p_Test.Close()
+                Exit Sub
+            End If
         Loop
         ' Turns paging off so "sh run" returns the whole configuration without stopping.
         p_Test.StandardInput.WriteLine("terminal length  0")
@@ -251,6 +259,15 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_show_running_end"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
+            If s Is Nothing Then
+                MsgBox("连接失败，请重新建立连接")
+                constr = ""
+                Me.Cursor = System.Windows.Forms.Cursors.Arrow
+                Label13.Visible = False
+                Button3.Enabled = True
+                p_Test.Close()
+                Exit Sub
+            End If
             entireoutput = entireoutput + s + Chr(13) + Chr(10)
         Loop
         ' txt_showrunning.txt always holds the latest running configuration after a write.
@@ -322,9 +339,6 @@ Public Class popupform
         System.Environment.CurrentDirectory = System.Windows.Forms.Application.StartupPath
         success1 = False
         timeout1 = False
-        p_Test.Start()
-        p_Test.StandardInput.WriteLine(constr)
-
         Try
             Form1.BackgroundWorker1.RunWorkerAsync()
         Catch ex As Exception
@@ -333,6 +347,8 @@ Public Class popupform
             Label13.Visible = False
             Exit Sub
         End Try
+        p_Test.Start()
+        p_Test.StandardInput.WriteLine(constr)
 
         s = ""
         p_Test.StandardInput.Write("show version" + Chr(13))
@@ -340,7 +356,7 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_version"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
-            If timeout1 Then
+            If timeout1 Or s Is Nothing Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
                 Form1.BackgroundWorker1.CancelAsync()
@@ -364,6 +380,14 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_sh_running"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
+            If s Is Nothing Then
+                MsgBox("连接失败，请重新建立连接")
+                constr = ""
+                Me.Cursor = System.Windows.Forms.Cursors.Arrow
+                Label13.Visible = False
+                p_Test.Close()
+                Exit Sub
+            End If
             entireoutput = entireoutput + s + Chr(13) + Chr(10)
         Loop
         p_Test.StandardInput.WriteLine("terminal length  0")

@@ -70,6 +70,16 @@ Public Class DeviceTests
         Assert.Equal("", vision_console.My.MySettings.Default.lasthost)
     End Sub
 
+    <Fact>
+    Public Sub Router_that_is_not_there_fails_with_a_message()
+        If Spawned() Then Return
+        Dim main As Form1 = Login()
+        Connect(main)
+        Assert.Equal("连接失败，请重新建立连接", Message(seconds:=30))
+        WaitFor(Function() constr = "")
+        Assert.Equal("", vision_console.My.MySettings.Default.lasthost)
+    End Sub
+
     ''' <summary>
     ''' The data file with history rows, as connects with 保存密码 leave them.
     ''' </summary>

@@ -40,6 +40,7 @@ Public Module Harness
                 .EnvironmentVariables("HOME") = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "vt-home-" & Guid.NewGuid().ToString("N"))).FullName
                 .EnvironmentVariables("PATH") = Path.Combine(Root, "stubs", "bin") & ":" & .EnvironmentVariables("PATH")
                 .EnvironmentVariables.Remove("MONO_IOMAP")
+                If device IsNot Nothing Then .EnvironmentVariables("VT_ROUTER") = CStr(device.Id)
             End With
             child.Start()
             Dim output = child.StandardOutput.ReadToEndAsync()
@@ -53,7 +54,7 @@ Public Module Harness
             ' itself when the test has passed.
             Assert.True(output.Result.Contains(Passed), errors.Result & output.Result)
         Finally
-            If device IsNot Nothing Then
+            If device IsNot Nothing AndAlso Not device.HasExited Then
                 device.Kill()
                 device.WaitForExit()
             End If
@@ -75,6 +76,15 @@ Public Module Harness
             Console.Error.WriteLine(ex.InnerException.ToString())
             Environment.Exit(1)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' In the child: takes the router stand-in away, as a device that goes down after the connect.
+    ''' </summary>
+    Public Sub StopRouter()
+        Dim device As Process = Process.GetProcessById(CInt(Environment.GetEnvironmentVariable("VT_ROUTER")))
+        device.Kill()
+        device.WaitForExit()
     End Sub
 
     ''' <summary>

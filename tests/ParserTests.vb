@@ -49,9 +49,11 @@ Public Class ParserTests
             "C    10.0.0.0/24 is directly connected, FastEthernet0/0",
             "S    192.168.5.0/24 [1/0] via 10.0.0.2",
             "S*   0.0.0.0/0 [1/0] via 10.0.0.254",
+            "O IA 10.1.0.0/16 [110/20] via 10.0.0.3, 00:01:02, FastEthernet0/0",
+            "                 [110/20] via 10.0.0.4, 00:01:02, FastEthernet0/1",
             "R1#hello_dalvezo_show ip route"))
         Dim main As Form1 = Login()
-        Assert.Equal({"C 10.0.0.0 /24 FastEthernet0/0 ", "S 192.168.5.0 /24 10.0.0.2 [1/0]", "S* 0.0.0.0 /0 10.0.0.254 [1/0]"},
+        Assert.Equal({"C 10.0.0.0 /24 FastEthernet0/0 ", "S 192.168.5.0 /24 10.0.0.2 [1/0]", "S* 0.0.0.0 /0 10.0.0.254 [1/0]", "O IA 10.1.0.0 /16 10.0.0.3 [110/20]"},
                      Ui.Do(Function() main.bsroute.Cast(Of DataRowView)().Select(Function(r) String.Join(" ", {"type", "des", "mask", "next", "ad"}.Select(Function(c) r(c).ToString()))).ToArray()))
     End Sub
 

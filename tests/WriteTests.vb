@@ -55,6 +55,12 @@ Public Class WriteTests
         Ui.Post(Sub() ContentClick(main.DataGridView2, 7, InterfaceRow(main, "Loopback0")))
         Assert.Equal("该端口为telnet通信端口，修改设置会断开当前链接，因此禁止修改。", Message())
         Assert.False(File.Exists(Beside("log.txt")))
+        ' A device gone since the connect: the state stays as it was.
+        StopRouter()
+        Ui.Post(Sub() ContentClick(main.DataGridView2, 7, InterfaceRow(main, "FastEthernet0/1")))
+        Assert.Equal("连接超时失败,请重新建立连接。", Message(seconds:=30))
+        WaitFor(Function() Not DirectCast(main.DataGridView2.Rows(InterfaceRow(main, "FastEthernet0/1")).DataBoundItem, DataRowView)("admin_boo"))
+        Assert.False(File.Exists(Beside("log.txt")))
     End Sub
 
     <Fact>
@@ -127,6 +133,14 @@ Public Class WriteTests
                     add.Button1.PerformClick()
                 End Sub)
         Assert.Equal("非命名ACL名称只能是数字。", Message())
+        WaitFor(Function() add.Button1.Enabled)
+        ' A device gone since the connect.
+        StopRouter()
+        Ui.Post(Sub()
+                    add.TextBox1.Text = "20"
+                    add.Button1.PerformClick()
+                End Sub)
+        Assert.Equal("连接超时失败,请重新建立连接。", Message(seconds:=30))
         Assert.False(File.Exists(Beside("log.txt")))
     End Sub
 
