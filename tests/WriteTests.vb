@@ -176,6 +176,15 @@ Public Class WriteTests
         Ui.Post(Sub() main.Button_delacl.PerformClick())
         Assert.Equal("请选择单条acl.", Message())
         Assert.Equal(2, Ui.Do(Function() main.DataGridView3.Rows.Count))
+        ' With no connection nothing is sent, and the ACL stays listed.
+        Ui.Do(Sub()
+                  main.DataGridView3.ClearSelection()
+                  main.DataGridView3.Rows(0).Selected = True
+              End Sub)
+        Ui.Post(Sub() main.Button_delacl.PerformClick())
+        Message(DialogResult.Yes)
+        Assert.Equal("请重新建立连接。", Message())
+        Assert.Equal(2, Ui.Do(Function() main.DataGridView3.Rows.Count))
     End Sub
 
     <Fact>
@@ -191,5 +200,6 @@ Public Class WriteTests
         Message(DialogResult.Yes)
         Assert.Equal("系统写入间隔时间过短，请5秒后重试。", Message())
         Assert.Contains("access-list 10", RunningConfig())
+        Assert.Equal(2, Ui.Do(Function() main.DataGridView3.Rows.Count))
     End Sub
 End Class
