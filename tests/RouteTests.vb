@@ -42,6 +42,17 @@ Public Class RouteTests
         WaitFor(Function() Not dialog.GroupBox1.Visible)
         Assert.Contains("ip route 10.9.9.0 255.255.255.0 10.0.0.2", Routes(dialog))
         Assert.Contains("ip route  10.9.9.0  255.255.255.0", File.ReadAllText(Beside("log.txt")))
+        ' A device gone since the connect.
+        StopRouter()
+        WaitFor(Function() Not main.BackgroundWorker1.IsBusy, 30)
+        Ui.Do(Sub()
+                  dialog.Button7.PerformClick()
+                  dialog.TextBox1.Text = "10.8.8.0"
+                  dialog.ComboBox1.Text = "255.255.255.0 /24 "
+                  dialog.TextBox2.Text = "10.0.0.2"
+              End Sub)
+        Ui.Post(Sub() dialog.Button5.PerformClick())
+        Assert.Equal("连接超时失败,请重新建立连接。", Message(seconds:=30))
         Ui.Do(Sub() dialog.Button3.PerformClick())
         WaitFor(Function() main.bsroute.Cast(Of DataRowView)().Any(Function(r) r("des") = "10.9.9.0" And r("mask") = "/24"))
     End Sub
@@ -118,7 +129,8 @@ Public Class RouteTests
     <Fact>
     Public Sub Policy_route_is_added()
         If Spawned(router:=True) Then Return
-        Dim dialog As Form_policy = Policies(WriteTests.ReadyToWrite())
+        Dim main As Form1 = WriteTests.ReadyToWrite()
+        Dim dialog As Form_policy = Policies(main)
         Ui.Do(Sub()
                   dialog.Button2.PerformClick()
                   dialog.TextBox1.Text = "PBR2"
@@ -128,6 +140,15 @@ Public Class RouteTests
         WaitFor(Function() Not dialog.GroupBox1.Visible)
         Assert.Contains("route-map PBR2  permit  20", File.ReadAllText(Beside("log.txt")))
         Assert.Contains(Ui.Do(Function() dialog.DataDataSet.policy.Select()), Function(r) r("name") = "PBR2" And CStr(r("setting")).Contains("route-map PBR2 permit 20"))
+        ' A device gone since the connect.
+        StopRouter()
+        WaitFor(Function() Not main.BackgroundWorker1.IsBusy, 30)
+        Ui.Do(Sub()
+                  dialog.Button2.PerformClick()
+                  dialog.TextBox1.Text = "PBR3"
+              End Sub)
+        Ui.Post(Sub() dialog.Button4.PerformClick())
+        Assert.Equal("连接超时失败,请重新建立连接。", Message(seconds:=30))
     End Sub
 
     <Fact>
