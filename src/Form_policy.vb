@@ -259,14 +259,7 @@ Public Class Form_policy
         Do While response1.ToLower.Contains("hello_dalvezo_sh_running") = False
             System.Windows.Forms.Application.DoEvents()
             response1 = p_Test.StandardOutput.ReadLine
-            If response1 Is Nothing Then
-                MsgBox("连接失败，请重新建立连接")
-                constr = ""
-                Me.Cursor = Cursors.Arrow
-                Label13.Visible = False
-                p_Test.Close()
-                Exit Sub
-            End If
+            If response1 Is Nothing Then sessionlost() : Exit Sub
         Loop
 
         ' This turns off paging, so the whole configuration arrives without waiting for a key
@@ -279,14 +272,7 @@ Public Class Form_policy
         Do While response2.ToLower.Contains("hello_dalvezo_show_running_end") = False
             System.Windows.Forms.Application.DoEvents()
             response2 = p_Test.StandardOutput.ReadLine
-            If response2 Is Nothing Then
-                MsgBox("连接失败，请重新建立连接")
-                constr = ""
-                Me.Cursor = Cursors.Arrow
-                Label13.Visible = False
-                p_Test.Close()
-                Exit Sub
-            End If
+            If response2 Is Nothing Then sessionlost() : Exit Sub
             ' Each line is appended before the loop test, so the saved file ends with the line
             ' holding "hello_dalvezo_show_running_end". getpolicy stops reading only at a line
             ' containing "hello_dalvezo", so it relies on this closing line.
@@ -316,6 +302,17 @@ Public Class Form_policy
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
+    End Sub
+
+    ''' <summary>
+    ''' The session ended before its marker: the form is given back and a new connection asked for.
+    ''' </summary>
+    Private Sub sessionlost()
+        MsgBox("连接失败，请重新建立连接")
+        constr = ""
+        Me.Cursor = Cursors.Arrow
+        Label13.Visible = False
+        p_Test.Close()
     End Sub
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged

@@ -136,15 +136,7 @@ Public Class form_addacl
         While readstring.ToLower.Contains("hello_dalvezo_show_running_begin") = False  '（方法）
             Application.DoEvents()
             readstring = p_Test.StandardOutput.ReadLine
-            If readstring Is Nothing Then
-                MsgBox("连接失败，请重新建立连接")
-                constr = ""
-                Me.Cursor = Cursors.Arrow
-                Button1.Enabled = True
-                Label13.Visible = False
-                p_Test.Close()
-                Exit Sub
-            End If
+            If readstring Is Nothing Then sessionlost() : Exit Sub
 
         End While
 
@@ -164,15 +156,7 @@ Public Class form_addacl
         While o2.ToLower.Contains("hello_dalvezo_show_running_end") = False  '（方法）
             Application.DoEvents()
             o2 = p_Test.StandardOutput.ReadLine
-            If o2 Is Nothing Then
-                MsgBox("连接失败，请重新建立连接")
-                constr = ""
-                Me.Cursor = Cursors.Arrow
-                Button1.Enabled = True
-                Label13.Visible = False
-                p_Test.Close()
-                Exit Sub
-            End If
+            If o2 Is Nothing Then sessionlost() : Exit Sub
             readstring = readstring & o2 & vbCrLf
 
         End While
@@ -198,6 +182,18 @@ Public Class form_addacl
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The session ended before its marker: the dialog is given back and a new connection asked for.
+    ''' </summary>
+    Private Sub sessionlost()
+        MsgBox("连接失败，请重新建立连接")
+        constr = ""
+        Me.Cursor = Cursors.Arrow
+        Button1.Enabled = True
+        Label13.Visible = False
+        p_Test.Close()
     End Sub
 
     Private Sub form_addacl_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

@@ -240,15 +240,7 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_sh_running"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
-            If s Is Nothing Then
-                MsgBox("连接失败，请重新建立连接")
-                constr = ""
-                Me.Cursor = System.Windows.Forms.Cursors.Arrow
-                Label13.Visible = False
-                Button3.Enabled = True
-                p_Test.Close()
-                Exit Sub
-            End If
+            If s Is Nothing Then sessionlost() : Exit Sub
         Loop
         ' Turns paging off so "sh run" returns the whole configuration without stopping.
         p_Test.StandardInput.WriteLine("terminal length  0")
@@ -259,15 +251,7 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_show_running_end"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
-            If s Is Nothing Then
-                MsgBox("连接失败，请重新建立连接")
-                constr = ""
-                Me.Cursor = System.Windows.Forms.Cursors.Arrow
-                Label13.Visible = False
-                Button3.Enabled = True
-                p_Test.Close()
-                Exit Sub
-            End If
+            If s Is Nothing Then sessionlost() : Exit Sub
             entireoutput = entireoutput + s + Chr(13) + Chr(10)
         Loop
         ' txt_showrunning.txt always holds the latest running configuration after a write.
@@ -380,14 +364,7 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_sh_running"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
-            If s Is Nothing Then
-                MsgBox("连接失败，请重新建立连接")
-                constr = ""
-                Me.Cursor = System.Windows.Forms.Cursors.Arrow
-                Label13.Visible = False
-                p_Test.Close()
-                Exit Sub
-            End If
+            If s Is Nothing Then sessionlost() : Exit Sub
             entireoutput = entireoutput + s + Chr(13) + Chr(10)
         Loop
         p_Test.StandardInput.WriteLine("terminal length  0")
@@ -426,6 +403,18 @@ Public Class popupform
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
         Button1.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The session ended before its marker: the form is given back and a new connection asked for.
+    ''' </summary>
+    Private Sub sessionlost()
+        MsgBox("连接失败，请重新建立连接")
+        constr = ""
+        Me.Cursor = System.Windows.Forms.Cursors.Arrow
+        Label13.Visible = False
+        Button3.Enabled = True
+        p_Test.Close()
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click

@@ -26,32 +26,33 @@ Public Class RouteTests
               End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Opens the add form, types a /24 route via 10.0.0.2 and clicks 确定.
+    ''' </summary>
+    Private Shared Sub AddRoute(ByVal dialog As Form_static_route, ByVal destination As String)
+        Ui.Do(Sub()
+                  dialog.Button7.PerformClick()
+                  dialog.TextBox1.Text = destination
+                  dialog.ComboBox1.Text = "255.255.255.0 /24 "
+                  dialog.TextBox2.Text = "10.0.0.2"
+              End Sub)
+        Ui.Post(Sub() dialog.Button5.PerformClick())
+    End Sub
+
     <Fact>
     Public Sub Static_route_is_added_and_the_route_view_follows()
         If Spawned(router:=True) Then Return
         Dim main As Form1 = WriteTests.ReadyToWrite()
         Dim dialog As Form_static_route = StaticRoutes(main)
         Assert.Equal({"ip route 192.168.5.0 255.255.255.0 10.0.0.2"}, Routes(dialog))
-        Ui.Do(Sub()
-                  dialog.Button7.PerformClick()
-                  dialog.TextBox1.Text = "10.9.9.0"
-                  dialog.ComboBox1.Text = "255.255.255.0 /24 "
-                  dialog.TextBox2.Text = "10.0.0.2"
-              End Sub)
-        Ui.Post(Sub() dialog.Button5.PerformClick())
+        AddRoute(dialog, "10.9.9.0")
         WaitFor(Function() Not dialog.GroupBox1.Visible)
         Assert.Contains("ip route 10.9.9.0 255.255.255.0 10.0.0.2", Routes(dialog))
         Assert.Contains("ip route  10.9.9.0  255.255.255.0", File.ReadAllText(Beside("log.txt")))
         ' A device gone since the connect.
         StopRouter()
         WaitFor(Function() Not main.BackgroundWorker1.IsBusy, 30)
-        Ui.Do(Sub()
-                  dialog.Button7.PerformClick()
-                  dialog.TextBox1.Text = "10.8.8.0"
-                  dialog.ComboBox1.Text = "255.255.255.0 /24 "
-                  dialog.TextBox2.Text = "10.0.0.2"
-              End Sub)
-        Ui.Post(Sub() dialog.Button5.PerformClick())
+        AddRoute(dialog, "10.8.8.0")
         Assert.Equal("连接超时失败,请重新建立连接。", Message(seconds:=30))
         Ui.Do(Sub() dialog.Button3.PerformClick())
         WaitFor(Function() main.bsroute.Cast(Of DataRowView)().Any(Function(r) r("des") = "10.9.9.0" And r("mask") = "/24"))
