@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button3_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btngetdata.Click
+    Private Sub btngetdata_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btngetdata.Click
 
 
         hostip = ComboBox1.Text

@@ -298,7 +298,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button3_Click_1(sender As System.Object, e As System.EventArgs) Handles Button_delacl.Click
+    Private Sub Button_delacl_Click(sender As System.Object, e As System.EventArgs) Handles Button_delacl.Click
         Dim a As String = ""
         Dim ac As String = ""
         If DataGridView3.SelectedRows.Count > 1 Then MsgBox("请选择单条acl.") : Exit Sub
@@ -441,7 +441,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' This makes btn_jingtailuyou the only checked toolbar button before the dialog opens.
     ''' </summary>
-    Private Sub ToolStripDropDownButton1_Click(sender As System.Object, e As System.EventArgs) Handles btn_jingtailuyou.Click
+    Private Sub btn_jingtailuyou_Click(sender As System.Object, e As System.EventArgs) Handles btn_jingtailuyou.Click
         btn_duankou.Checked = False
         btn_luyoubiao.Checked = False
         btn_wendu.Checked = False
@@ -453,7 +453,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Checks the toolbar button alone, as ToolStripDropDownButton1_Click does.
+    ''' Checks the toolbar button alone, as btn_jingtailuyou_Click does.
     ''' </summary>
     Private Sub checkbutton(ByVal button As ToolStripButton)
         For Each b As ToolStripButton In New ToolStripButton() {btn_duankou, btn_luyoubiao, btn_wendu, btn_acl, btn_arp, btn_jingtailuyou, btn_celueluyou}
