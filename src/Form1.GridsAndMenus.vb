@@ -74,26 +74,26 @@ Partial Public Class Form1
             ' device session.
             p_Test.StandardInput.WriteLine(constr)
 
-            ' Chr(&HD) is a carriage return, used as the device's line ending instead of
+            ' A carriage return (vbCr) is the device's line ending, used instead of
             ' WriteLine's CR LF.
-            p_Test.StandardInput.Write("conf t" & Chr(&HD))
-            p_Test.StandardInput.Write("int " & current_int & Chr(&HD))
+            p_Test.StandardInput.Write("conf t" & vbCr)
+            p_Test.StandardInput.Write("int " & current_int & vbCr)
             ' True here means the interface is treated as up, so it is shut down and admin_boo
             ' becomes False. Any other value brings the interface up and sets admin_boo to True.
             If (Me.DataGridView2.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = True) Then
-                p_Test.StandardInput.Write("shutdown " & Chr(&HD))
+                p_Test.StandardInput.Write("shutdown " & vbCr)
                 rz &= "shutdown " & vbNewLine
 
                 dv_int.Row("admin_boo") = False
             Else
-                p_Test.StandardInput.Write("no shutdown " & Chr(&HD))
+                p_Test.StandardInput.Write("no shutdown " & vbCr)
                 rz &= "no shutdown " & vbNewLine
                 dv_int.Row("admin_boo") = True
             End If
             ' The marker is sent as a command so that its echo in the output marks where the reply
             ' ends. The loop below reads until it sees it, and timeout1 is only checked after each
             ' line arrives.
-            p_Test.StandardInput.Write("end_dalvezo" & Chr(&HD))
+            p_Test.StandardInput.Write("end_dalvezo" & vbCr)
             Dim tmline1 As String = ""
 
             While Not tmline1.Contains(("end_dalvezo"))
@@ -116,12 +116,12 @@ Partial Public Class Form1
             tmline1 = ""
             current_int_setting = ""
 
-            p_Test.StandardInput.Write("end" & Chr(&HD))
-            p_Test.StandardInput.Write("show run interface " & current_int & Chr(&HD))
+            p_Test.StandardInput.Write("end" & vbCr)
+            p_Test.StandardInput.Write("show run interface " & current_int & vbCr)
 
             ' This marker differs from the first one, so the loop below stops only after the
             ' output of the show command above.
-            p_Test.StandardInput.Write("sh end_dalvezo" & Chr(&HD))
+            p_Test.StandardInput.Write("sh end_dalvezo" & vbCr)
             Dim bb As Boolean = False
             While tmline1.Contains(("sh end_dalvezo")) = False
                 tmline1 = p_Test.StandardOutput.ReadLine()
@@ -136,8 +136,8 @@ Partial Public Class Form1
             End While
             success1 = True
 
-            p_Test.StandardInput.Write("show  interface " & current_int & Chr(&HD))
-            p_Test.StandardInput.Write("sh end_dalvezo_shin" & Chr(&HD))
+            p_Test.StandardInput.Write("show  interface " & current_int & vbCr)
+            p_Test.StandardInput.Write("sh end_dalvezo_shin" & vbCr)
             tmline1 = ""
 
             ' Lines are joined without separators. The status test below only needs a substring
@@ -365,12 +365,12 @@ Partial Public Class Form1
         p_Test.Start()
 
         p_Test.StandardInput.WriteLine(constr)
-        p_Test.StandardInput.Write("conf t" & Chr(&HD))
+        p_Test.StandardInput.Write("conf t" & vbCr)
 
-        p_Test.StandardInput.Write(a & Chr(&HD))
+        p_Test.StandardInput.Write(a & vbCr)
 
 
-        p_Test.StandardInput.Write("end_dalvezo" & Chr(&HD))
+        p_Test.StandardInput.Write("end_dalvezo" & vbCr)
 
         ' The exit lines are written before any output is read. The reply is read only afterwards.
         p_Test.StandardInput.WriteLine("exit")

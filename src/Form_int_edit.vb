@@ -48,12 +48,12 @@ Public Class Form_int_edit
         rz &= "操作命令：" & vbNewLine & "conf t" & vbNewLine & "int " & current_int & vbNewLine & lines
 
         p_Test.StandardInput.WriteLine(constr)
-        p_Test.StandardInput.Write("conf t" & Chr(&HD))
-        p_Test.StandardInput.Write("int " & current_int & Chr(&HD))
-        p_Test.StandardInput.Write(lines.Replace(vbNewLine, Chr(&HD)))
-        p_Test.StandardInput.Write("end" & Chr(&HD))
-        p_Test.StandardInput.Write("show run interface " & current_int & Chr(&HD))
-        p_Test.StandardInput.Write("sh end_dalvezo" & Chr(&HD))
+        p_Test.StandardInput.Write("conf t" & vbCr)
+        p_Test.StandardInput.Write("int " & current_int & vbCr)
+        p_Test.StandardInput.Write(lines.Replace(vbNewLine, vbCr))
+        p_Test.StandardInput.Write("end" & vbCr)
+        p_Test.StandardInput.Write("show run interface " & current_int & vbCr)
+        p_Test.StandardInput.Write("sh end_dalvezo" & vbCr)
         ' As in the main window: the lines after the first "!" are the interface's block.
         Dim tmline1 As String = ""
         Dim bb As Boolean = False

@@ -228,8 +228,8 @@ Public Class Form_static_route
         Dim dgr As DataGridViewRow, str As String
         For Each dgr In Me.DataGridView1.SelectedRows
             str = dgr.Cells(0).Value
-            str = str.Replace(Chr(13), "")
-            str = str.Replace(Chr(10), "")
+            str = str.Replace(vbCr, "")
+            str = str.Replace(vbLf, "")
             tbuz = tbuz & ("no " & str & vbCrLf)
         Next
 
@@ -268,8 +268,8 @@ Public Class Form_static_route
         p_Test.StandardInput.WriteLine(constr)
         Dim srs As String
         srs = ""
-        p_Test.StandardInput.Write("show version" & Chr(13))
-        p_Test.StandardInput.Write("show hello_dalvezo_version" & Chr(13))
+        p_Test.StandardInput.Write("show version" & vbCr)
+        p_Test.StandardInput.Write("show hello_dalvezo_version" & vbCr)
 
         While Not srs.ToLower.Contains("hello_dalvezo_version")
             Application.DoEvents()
@@ -290,9 +290,9 @@ Public Class Form_static_route
 
         success1 = True
 
-        p_Test.StandardInput.Write("conf t" & Chr(13))
-        p_Test.StandardInput.Write(tbuz & Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo_1" & Chr(13))
+        p_Test.StandardInput.Write("conf t" & vbCr)
+        p_Test.StandardInput.Write(tbuz & vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo_1" & vbCr)
 
 
         p_Test.StandardInput.WriteLine("exit")
@@ -321,15 +321,15 @@ Public Class Form_static_route
 
         p_Test.StandardInput.WriteLine(constr)
         p_Test.StandardInput.WriteLine("terminal length  0")
-        p_Test.StandardInput.Write("sh run" & Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo" & Chr(13))
+        p_Test.StandardInput.Write("sh run" & vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
 
         srs = ""
 
         While Not srs.ToLower.Contains("hello_dalvezo")
             ' The output may end without the marker when the session is gone.
             If p_Test.StandardOutput.EndOfStream Then Exit While
-            srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
+            srs = srs & p_Test.StandardOutput.ReadLine() + vbCrLf
         End While
 
         If Not srs.ToLower.Contains("#") Then
@@ -397,8 +397,8 @@ Public Class Form_static_route
         p_Test.Start()
 
         p_Test.StandardInput.WriteLine(constr)
-        p_Test.StandardInput.Write("conf t" & Chr(13))
-        p_Test.StandardInput.Write(tbuz & Chr(13))
+        p_Test.StandardInput.Write("conf t" & vbCr)
+        p_Test.StandardInput.Write(tbuz & vbCr)
 
         p_Test.StandardInput.WriteLine("exit")
         p_Test.StandardInput.WriteLine("exit")
@@ -422,15 +422,15 @@ Public Class Form_static_route
 
         p_Test.StandardInput.WriteLine(constr)
         p_Test.StandardInput.WriteLine("terminal length  0")
-        p_Test.StandardInput.Write("sh run" & Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo" & Chr(13))
+        p_Test.StandardInput.Write("sh run" & vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
         Dim srs As String
         srs = ""
 
         While Not srs.ToLower.Contains("hello_dalvezo")
             ' The output may end without the marker when the session is gone.
             If p_Test.StandardOutput.EndOfStream Then Exit While
-            srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
+            srs = srs & p_Test.StandardOutput.ReadLine() + vbCrLf
         End While
 
         ' Without a device prompt the session never reached the device: the saved routes are
@@ -545,8 +545,8 @@ Public Class Form_static_route
         p_Test.StandardInput.WriteLine(constr)
         Dim srs As String
         srs = ""
-        p_Test.StandardInput.Write("show version" & Chr(13))
-        p_Test.StandardInput.Write("show hello_dalvezo_version" & Chr(13))
+        p_Test.StandardInput.Write("show version" & vbCr)
+        p_Test.StandardInput.Write("show hello_dalvezo_version" & vbCr)
 
         While Not srs.ToLower.Contains("hello_dalvezo_version")
             Application.DoEvents()
@@ -565,8 +565,8 @@ Public Class Form_static_route
 
         success1 = True
 
-        p_Test.StandardInput.Write("conf t" & Chr(13))
-        p_Test.StandardInput.Write(vvvv & Chr(13))
+        p_Test.StandardInput.Write("conf t" & vbCr)
+        p_Test.StandardInput.Write(vvvv & vbCr)
 
         p_Test.StandardInput.WriteLine("exit")
         p_Test.StandardInput.WriteLine("exit")
@@ -593,15 +593,15 @@ Public Class Form_static_route
 
         p_Test.StandardInput.WriteLine(constr)
         p_Test.StandardInput.WriteLine("terminal length  0")
-        p_Test.StandardInput.Write("sh run" & Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo" & Chr(13))
+        p_Test.StandardInput.Write("sh run" & vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
 
         srs = ""
 
         While Not srs.ToLower.Contains("hello_dalvezo")
             Application.DoEvents()
             If p_Test.StandardOutput.EndOfStream Then Exit While
-            srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
+            srs = srs & p_Test.StandardOutput.ReadLine() + vbCrLf
         End While
 
         If Not srs.ToLower.Contains("#") Then
@@ -637,15 +637,15 @@ Public Class Form_static_route
 
             p_Test.StandardInput.WriteLine(constr)
             p_Test.StandardInput.WriteLine("terminal length  0")
-            p_Test.StandardInput.Write("sh ip route" & Chr(13))
-            p_Test.StandardInput.Write("sh hello_dalvezo" & Chr(13))
+            p_Test.StandardInput.Write("sh ip route" & vbCr)
+            p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
 
             srs = ""
 
             While Not srs.ToLower.Contains("hello_dalvezo")
                 Application.DoEvents()
                 If p_Test.StandardOutput.EndOfStream Then Exit While
-                srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
+                srs = srs & p_Test.StandardOutput.ReadLine() + vbCrLf
             End While
 
             If Not srs.ToLower.Contains("#") Then
@@ -737,7 +737,7 @@ Public Class Form_static_route
         Me.bs.MoveFirst()
         For i = 1 To Me.bs.Count
             Dim drv3 As DataRowView = Me.bs.Current()
-            stbuf = stbuf & drv3.Row.Item("sroute") & (Chr(13) + Chr(10))
+            stbuf = stbuf & drv3.Row.Item("sroute") & vbCrLf
             Me.bs.MoveNext()
         Next
 
@@ -763,8 +763,8 @@ Public Class Form_static_route
             For Each lineone As String In oneline
                 If lineone.Length > 2 And lineone.ToLower.Contains("ip route") Then
 
-                    lineone = lineone.Replace(Chr(13), "")
-                    lineone = lineone.Replace(Chr(10), "")
+                    lineone = lineone.Replace(vbCr, "")
+                    lineone = lineone.Replace(vbLf, "")
                     tbuz = tbuz & lineone & vbCrLf
 
                 End If
@@ -811,15 +811,15 @@ Public Class Form_static_route
         End Try
         p_Test.Start()
         p_Test.StandardInput.WriteLine(constr)
-        p_Test.StandardInput.Write("conf t" & Chr(13))
-        p_Test.StandardInput.Write(tbuz & Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo" & Chr(13))
+        p_Test.StandardInput.Write("conf t" & vbCr)
+        p_Test.StandardInput.Write(tbuz & vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
         Dim aline As String
         aline = ""
 
         While Not aline.ToLower.Contains("hello_dalvezo")
             Application.DoEvents()
-            aline = aline & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
+            aline = aline & p_Test.StandardOutput.ReadLine() + vbCrLf
             If timeout1 = True Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
@@ -856,13 +856,13 @@ Public Class Form_static_route
         p_Test.Start()
         p_Test.StandardInput.WriteLine(constr)
         p_Test.StandardInput.WriteLine("terminal length  0")
-        p_Test.StandardInput.Write("sh run" & Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo" & Chr(13))
+        p_Test.StandardInput.Write("sh run" & vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
 
         aline = ""
         While Not aline.ToLower.Contains("hello_dalvezo")
             Application.DoEvents()
-            aline = aline & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
+            aline = aline & p_Test.StandardOutput.ReadLine() + vbCrLf
             If timeout1 = True Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
@@ -910,14 +910,14 @@ Public Class Form_static_route
             p_Test.Start()
             p_Test.StandardInput.WriteLine(constr)
             p_Test.StandardInput.WriteLine("terminal length  0")
-            p_Test.StandardInput.Write("sh ip route" & Chr(13))
-            p_Test.StandardInput.Write("sh hello_dalvezo" & Chr(13))
+            p_Test.StandardInput.Write("sh ip route" & vbCr)
+            p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
             srs = ""
 
             While Not srs.ToLower.Contains("hello_dalvezo")
                 Application.DoEvents()
                 If p_Test.StandardOutput.EndOfStream Then Exit While
-                srs = srs & p_Test.StandardOutput.ReadLine() + (Chr(13) + Chr(10))
+                srs = srs & p_Test.StandardOutput.ReadLine() + vbCrLf
             End While
 
             If Not srs.ToLower.Contains("#") Then
@@ -1012,7 +1012,7 @@ Public Class Form_static_route
 
         Dim dgr As DataGridViewRow
         For Each dgr In Me.DataGridView1.SelectedRows
-            stbuf = stbuf & dgr.Cells(0).Value & (Chr(13) + Chr(10))
+            stbuf = stbuf & dgr.Cells(0).Value & vbCrLf
         Next
 
 

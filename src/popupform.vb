@@ -24,7 +24,7 @@ Public Class popupform
         Dim sname As String
         ' Lines are split on CR only, so any LF stays in each line. Text before the first
         ' route-map line is ignored.
-        For Each s As String In policysetting.Split(Chr(13))
+        For Each s As String In policysetting.Split(ControlChars.Cr)
             Dim sline As String = s
             ' This check runs before the route-map check: a "!" line ends the current entry, is
             ' not added, and a route-map line containing "!" still opens a new one.
@@ -79,7 +79,7 @@ Public Class popupform
         Dim sname As String
         TreeView1.Nodes.Clear()
         Dim fugeton As Boolean = False
-        For Each s As String In policysetting.Split(Chr(13))
+        For Each s As String In policysetting.Split(ControlChars.Cr)
             Dim sline As String = s
             If s.ToLower.Contains("!") Then
                 fugeton = False
@@ -178,9 +178,9 @@ Public Class popupform
         rz = "日期：" + Format(Now, "yyyy-MM-dd HH:mm:ss") + "  "
         rz = rz + "登录用户：" + usernow + "  " + "登录用户IP：" + System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName()).AddressList(0).ToString() + "  "
         rz = rz + "登录主机：" + hostip + "  "
-        rz = rz + "操作命令：" + Chr(13) + Chr(10)
-        rz = rz + "conf t" + Chr(13) + Chr(10)
-        rz = rz + "no " + currentnodetxt + Chr(13) + Chr(10)
+        rz = rz + "操作命令：" + vbCrLf
+        rz = rz + "conf t" + vbCrLf
+        rz = rz + "no " + currentnodetxt + vbCrLf
         Try
             ' RunWorkerAsync throws while the worker is still busy from a previous write, so that
             ' case is shown as "retry later", before the shell is started.
@@ -202,8 +202,8 @@ Public Class popupform
         ' The marker command's text shows up in the output after the earlier command's output, so
         ' reading until a line contains it consumes everything before. The timeout is checked only
         ' in this loop.
-        p_Test.StandardInput.Write("show version" + Chr(13))
-        p_Test.StandardInput.Write("show hello_dalvezo_version" + Chr(13))
+        p_Test.StandardInput.Write("show version" + vbCr)
+        p_Test.StandardInput.Write("show hello_dalvezo_version" + vbCr)
         Do While Not (s.ToLower.Contains("hello_dalvezo_version"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
@@ -222,21 +222,21 @@ Public Class popupform
         ' The entry is replaced, not patched: "no <header>" removes it, then the header and the
         ' edited body are sent. CR and LF are stripped so the header goes as one command.
         cmd = "no " + currentnodetxt
-        cmd = cmd.Replace(Chr(13), "")
-        cmd = cmd.Replace(Chr(10), "")
-        p_Test.StandardInput.Write("conf t" + Chr(13))
-        p_Test.StandardInput.Write(cmd + Chr(13))
+        cmd = cmd.Replace(vbCr, "")
+        cmd = cmd.Replace(vbLf, "")
+        p_Test.StandardInput.Write("conf t" + vbCr)
+        p_Test.StandardInput.Write(cmd + vbCr)
         cmd = currentnodetxt
-        cmd = cmd.Replace(Chr(13), "")
-        cmd = cmd.Replace(Chr(10), "")
-        p_Test.StandardInput.Write(cmd + Chr(13))
+        cmd = cmd.Replace(vbCr, "")
+        cmd = cmd.Replace(vbLf, "")
+        p_Test.StandardInput.Write(cmd + vbCr)
         Dim s1 As String
         s1 = TextBox1.Text
-        rz = rz + s1 + Chr(13) + Chr(10)
+        rz = rz + s1 + vbCrLf
         ' Each CRLF-separated line of the text box reaches the device as its own command.
-        p_Test.StandardInput.Write(s1 + Chr(13))
-        p_Test.StandardInput.Write("end" + Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo_sh_running" + Chr(13))
+        p_Test.StandardInput.Write(s1 + vbCr)
+        p_Test.StandardInput.Write("end" + vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo_sh_running" + vbCr)
         Do While Not (s.ToLower.Contains("hello_dalvezo_sh_running"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
@@ -244,15 +244,15 @@ Public Class popupform
         Loop
         ' Turns paging off so "sh run" returns the whole configuration without stopping.
         p_Test.StandardInput.WriteLine("terminal length  0")
-        p_Test.StandardInput.Write("sh run" + Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo_show_running_end" + Chr(13))
+        p_Test.StandardInput.Write("sh run" + vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo_show_running_end" + vbCr)
         s = ""
         entireoutput = ""
         Do While Not (s.ToLower.Contains("hello_dalvezo_show_running_end"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
             If s Is Nothing Then sessionlost() : Exit Sub
-            entireoutput = entireoutput + s + Chr(13) + Chr(10)
+            entireoutput = entireoutput + s + vbCrLf
         Loop
         ' txt_showrunning.txt always holds the latest running configuration after a write.
         If My.Computer.FileSystem.FileExists(System.Windows.Forms.Application.StartupPath + "\txt_showrunning.txt") Then
@@ -309,9 +309,9 @@ Public Class popupform
         rz = "日期：" + Format(Now, "yyyy-MM-dd HH:mm:ss") + "  "
         rz = rz + "登录用户：" + usernow + "  " + "登录用户IP：" + System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName()).AddressList(0).ToString() + "  "
         rz = rz + "登录主机：" + hostip + "  "
-        rz = rz + "操作命令：" + Chr(13) + Chr(10)
-        rz = rz + "conf t" + Chr(13) + Chr(10)
-        rz = rz + zn1 + Chr(13) + Chr(10)
+        rz = rz + "操作命令：" + vbCrLf
+        rz = rz + "conf t" + vbCrLf
+        rz = rz + zn1 + vbCrLf
         p_Test = New System.Diagnostics.Process()
         p_Test.StartInfo.FileName = "cmd.exe"
         p_Test.StartInfo.UseShellExecute = False
@@ -335,8 +335,8 @@ Public Class popupform
         p_Test.StandardInput.WriteLine(constr)
 
         s = ""
-        p_Test.StandardInput.Write("show version" + Chr(13))
-        p_Test.StandardInput.Write("show hello_dalvezo_version" + Chr(13))
+        p_Test.StandardInput.Write("show version" + vbCr)
+        p_Test.StandardInput.Write("show hello_dalvezo_version" + vbCr)
         Do While Not (s.ToLower.Contains("hello_dalvezo_version"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
@@ -350,33 +350,33 @@ Public Class popupform
             End If
         Loop
         success1 = True
-        p_Test.StandardInput.Write("conf t" + Chr(13))
+        p_Test.StandardInput.Write("conf t" + vbCr)
         zn1 = "no " + zn1
-        zn1 = zn1.Replace(Chr(13), "")
-        zn1 = zn1.Replace(Chr(10), "")
+        zn1 = zn1.Replace(vbCr, "")
+        zn1 = zn1.Replace(vbLf, "")
 
-        p_Test.StandardInput.Write(zn1 + Chr(13))
-        p_Test.StandardInput.Write("end" + Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo_sh_running" + Chr(13))
-        rz = rz + zn1 + Chr(13) + Chr(10)
+        p_Test.StandardInput.Write(zn1 + vbCr)
+        p_Test.StandardInput.Write("end" + vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo_sh_running" + vbCr)
+        rz = rz + zn1 + vbCrLf
         s = ""
         entireoutput = ""
         Do While Not (s.ToLower.Contains("hello_dalvezo_sh_running"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
             If s Is Nothing Then sessionlost() : Exit Sub
-            entireoutput = entireoutput + s + Chr(13) + Chr(10)
+            entireoutput = entireoutput + s + vbCrLf
         Loop
         p_Test.StandardInput.WriteLine("terminal length  0")
-        p_Test.StandardInput.Write("sh run" + Chr(13))
-        p_Test.StandardInput.Write("sh hello_dalvezo_show_running_end" + Chr(13))
+        p_Test.StandardInput.Write("sh run" + vbCr)
+        p_Test.StandardInput.Write("sh hello_dalvezo_show_running_end" + vbCr)
         s = ""
         entireoutput = ""
         ' Here entireoutput holds the last line read and s collects the file content.
         Do While Not (entireoutput.ToLower.Contains("hello_dalvezo_show_running_end"))
             System.Windows.Forms.Application.DoEvents()
             entireoutput = p_Test.StandardOutput.ReadLine()
-            s = s + entireoutput + Chr(13) + Chr(10)
+            s = s + entireoutput + vbCrLf
         Loop
         If My.Computer.FileSystem.FileExists(System.Windows.Forms.Application.StartupPath + "\txt_showrunning.txt") Then
             My.Computer.FileSystem.DeleteFile(System.Windows.Forms.Application.StartupPath + "\txt_showrunning.txt")
