@@ -12,8 +12,8 @@ Partial Public Class Form1
         Dim ra As String = ""
         Dim str As String = ""
 
-        Dim constr As String
-        constr = "plink -telnet " + TextBox2.Text
+        Dim telnetcmd As String
+        telnetcmd = "plink -telnet " + TextBox2.Text
         Timer1.Enabled = True
         p_Test = New Process
 
@@ -32,7 +32,7 @@ Partial Public Class Form1
             Environment.CurrentDirectory = Application.StartupPath
             p_Test.Start()
             BackgroundWorker1.RunWorkerAsync()
-            p_Test.StandardInput.WriteLine(constr)
+            p_Test.StandardInput.WriteLine(telnetcmd)
             ' Zero length turns off paging, so the output arrives without pauses for a keypress.
             p_Test.StandardInput.WriteLine("terminal length  0")
             p_Test.StandardInput.WriteLine("show ip route")
@@ -301,7 +301,7 @@ Partial Public Class Form1
             If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showrunning.txt") Then
                 My.Computer.FileSystem.DeleteFile((Application.StartupPath + "\txt_showrunning.txt"))
             End If
-            My.Computer.FileSystem.WriteAllText((Application.StartupPath + "\txt_showrunning.txt"), ra, False)
+            My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\txt_showrunning.txt", ra, False)
 
             p_Test.StandardInput.WriteLine("terminal length  0")
             p_Test.StandardInput.WriteLine("show ip route")
@@ -322,7 +322,7 @@ Partial Public Class Form1
             If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showiproute.txt") Then
                 My.Computer.FileSystem.DeleteFile((Application.StartupPath + "\txt_showiproute.txt"))
             End If
-            My.Computer.FileSystem.WriteAllText((Application.StartupPath + "\txt_showiproute.txt"), ra, False)
+            My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\txt_showiproute.txt", ra, False)
 
 
             p_Test.StandardInput.WriteLine("terminal length  0")
@@ -350,7 +350,7 @@ Partial Public Class Form1
             If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showinterface.txt") Then
                 My.Computer.FileSystem.DeleteFile((Application.StartupPath + "\txt_showinterface.txt"))
             End If
-            My.Computer.FileSystem.WriteAllText((Application.StartupPath + "\txt_showinterface.txt"), ra, False)
+            My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\txt_showinterface.txt", ra, False)
 
 
 
@@ -381,7 +381,7 @@ Partial Public Class Form1
             If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showenvironmenttemperature.txt") Then
                 My.Computer.FileSystem.DeleteFile((Application.StartupPath + "\txt_showenvironmenttemperature.txt"))
             End If
-            My.Computer.FileSystem.WriteAllText((Application.StartupPath + "\txt_showenvironmenttemperature.txt"), ra, False)
+            My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\txt_showenvironmenttemperature.txt", ra, False)
 
             Dim begin As Boolean = False
             p_Test.StandardInput.WriteLine("terminal length  0")
@@ -423,7 +423,7 @@ Partial Public Class Form1
             If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showarp.txt") Then
                 My.Computer.FileSystem.DeleteFile((Application.StartupPath + "\txt_showarp.txt"))
             End If
-            My.Computer.FileSystem.WriteAllText((Application.StartupPath + "\txt_showarp.txt"), ra, False)
+            My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\txt_showarp.txt", ra, False)
 
             ' The time is saved only after all five files have been written.
             My.Settings.lasttime = Now

@@ -96,7 +96,7 @@ Partial Public Class Form1
             p_Test.StandardInput.Write("end_dalvezo" & vbCr)
             Dim tmline1 As String = ""
 
-            While Not tmline1.Contains(("end_dalvezo"))
+            While Not tmline1.Contains("end_dalvezo")
 
 
                 tmline1 = p_Test.StandardOutput.ReadLine()
@@ -122,14 +122,14 @@ Partial Public Class Form1
             ' This marker differs from the first one, so the loop below stops only after the
             ' output of the show command above.
             p_Test.StandardInput.Write("sh end_dalvezo" & vbCr)
-            Dim bb As Boolean = False
-            While tmline1.Contains(("sh end_dalvezo")) = False
+            Dim begin As Boolean = False
+            While tmline1.Contains("sh end_dalvezo") = False
                 tmline1 = p_Test.StandardOutput.ReadLine()
                 ' Lines before the first line holding "!" are skipped. After that, every line
                 ' without "!" and without the marker is kept, so current_int_setting holds only
                 ' the interface's config body.
-                If tmline1.Contains(("!")) Then bb = True
-                If bb = True And tmline1.Contains(("dalvezo")) = False And tmline1.Contains(("!")) = False Then
+                If tmline1.Contains("!") Then begin = True
+                If begin = True And tmline1.Contains("dalvezo") = False And tmline1.Contains("!") = False Then
                     current_int_setting += tmline1 & vbNewLine
                 End If
 
@@ -142,7 +142,7 @@ Partial Public Class Form1
 
             ' Lines are joined without separators. The status test below only needs a substring
             ' match, so line breaks do not matter.
-            While tmline1.Contains(("end_dalvezo_shin")) = False
+            While tmline1.Contains("end_dalvezo_shin") = False
 
                 tmline1 += p_Test.StandardOutput.ReadLine
             End While
@@ -289,8 +289,7 @@ Partial Public Class Form1
         Dim address3 As Integer = ipadd1.Substring(0, InStr(ipadd1, ".") - 1)
         ipadd1 = ipadd1.Substring(InStr(ipadd1, "."), ipadd1.Length - InStr(ipadd1, "."))
         Dim address4 As Integer = ipadd1
-        Dim address_erjin As String = Format(Val(Convert.ToString(address1, 2)), "00000000") & Format(Val(Convert.ToString(address2, 2)), "00000000") & Format(Val(Convert.ToString(address3, 2)), "00000000") & Format(Val(Convert.ToString(address4, 2)), "00000000")
-        Return address_erjin
+        Return Format(Val(Convert.ToString(address1, 2)), "00000000") & Format(Val(Convert.ToString(address2, 2)), "00000000") & Format(Val(Convert.ToString(address3, 2)), "00000000") & Format(Val(Convert.ToString(address4, 2)), "00000000")
     End Function
 
     Private Sub Button_addacl_Click(sender As System.Object, e As System.EventArgs) Handles Button_addacl.Click
@@ -379,7 +378,7 @@ Partial Public Class Form1
         p_Test.StandardInput.WriteLine("exit")
 
         a = ""
-        While a.Contains(("end_dalvezo")) = False
+        While a.Contains("end_dalvezo") = False
 
             ' From here on, a holds the collected device output rather than the commands built
             ' above, and that output is what goes to the log.

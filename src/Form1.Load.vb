@@ -3,10 +3,10 @@ Partial Public Class Form1
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim i As Integer = 1
-        Dim directory, msg, returnmsg, sendmsg As String
+        Dim directory, msg, returnmsg, recvmsg As String
         directory = ""
         returnmsg = ""
-        sendmsg = ""
+        recvmsg = ""
 
         msg = "plink -telnet 10.20.10.1 "
 
@@ -21,55 +21,55 @@ Partial Public Class Form1
         myProcess.StandardInput.WriteLine("I:")
         myProcess.StandardInput.WriteLine("cd\vision_console\vision_console")
         myProcess.StandardInput.WriteLine(msg)
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("User Access Verification".ToLower))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("User Access Verification".ToLower))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine()
-            returnmsg = returnmsg + sendmsg + vbCrLf
+            recvmsg = myProcess.StandardOutput.ReadLine()
+            returnmsg = returnmsg + recvmsg + vbCrLf
         Loop
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("password:"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("password:"))
             i += 1
             Application.DoEvents()
-            sendmsg = sendmsg + Convert.ToChar(myProcess.StandardOutput.Read())
+            recvmsg = recvmsg + Convert.ToChar(myProcess.StandardOutput.Read())
             Application.DoEvents()
         Loop
         myProcess.StandardInput.WriteLine("ROUTER_A_PASSWORD")
         returnmsg = ""
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains(">"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains(">"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
-            returnmsg = returnmsg & sendmsg
+            recvmsg = myProcess.StandardOutput.ReadLine
+            returnmsg = returnmsg & recvmsg
         Loop
         myProcess.StandardInput.WriteLine("en")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("password:"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("password:"))
             Application.DoEvents()
-            sendmsg = sendmsg + Convert.ToChar(myProcess.StandardOutput.Read())
+            recvmsg = recvmsg + Convert.ToChar(myProcess.StandardOutput.Read())
         Loop
         returnmsg += "enable" + vbCrLf
         myProcess.StandardInput.WriteLine("ENABLE_PASSWORD")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
+            recvmsg = myProcess.StandardOutput.ReadLine
         Loop
 
         myProcess.StandardInput.WriteLine("terminal length  0")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
+            recvmsg = myProcess.StandardOutput.ReadLine
         Loop
         myProcess.StandardOutput.ReadLine()
         myProcess.StandardInput.WriteLine("sh run")
         myProcess.StandardOutput.ReadLine()
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
-            returnmsg = returnmsg & sendmsg + vbCrLf
+            recvmsg = myProcess.StandardOutput.ReadLine
+            returnmsg = returnmsg & recvmsg + vbCrLf
         Loop
         RichTextBox1.Text = returnmsg
         ' The first exit ends the session and the second the shell, before the handle is closed.
@@ -80,10 +80,10 @@ Partial Public Class Form1
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim i As Integer = 1
-        Dim directory, msg, returnmsg, sendmsg As String
+        Dim directory, msg, returnmsg, recvmsg As String
         directory = ""
         returnmsg = ""
-        sendmsg = ""
+        recvmsg = ""
 
         msg = "plink -telnet 10.20.10.253 "
         Dim myProcess As New Process
@@ -97,55 +97,55 @@ Partial Public Class Form1
         myProcess.StandardInput.WriteLine("I:")
         myProcess.StandardInput.WriteLine("cd\vision_console\vision_console")
         myProcess.StandardInput.WriteLine(msg)
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("User Access Verification".ToLower))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("User Access Verification".ToLower))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine()
-            returnmsg = returnmsg + sendmsg + vbCrLf
+            recvmsg = myProcess.StandardOutput.ReadLine()
+            returnmsg = returnmsg + recvmsg + vbCrLf
         Loop
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("password:"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("password:"))
             i += 1
             Application.DoEvents()
-            sendmsg = sendmsg + Convert.ToChar(myProcess.StandardOutput.Read())
+            recvmsg = recvmsg + Convert.ToChar(myProcess.StandardOutput.Read())
             Application.DoEvents()
         Loop
         myProcess.StandardInput.WriteLine("ROUTER_B_PASSWORD")
         returnmsg = ""
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains(">"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains(">"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
-            returnmsg = returnmsg & sendmsg
+            recvmsg = myProcess.StandardOutput.ReadLine
+            returnmsg = returnmsg & recvmsg
         Loop
         myProcess.StandardInput.WriteLine("en")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("password:"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("password:"))
             Application.DoEvents()
-            sendmsg = sendmsg + Convert.ToChar(myProcess.StandardOutput.Read())
+            recvmsg = recvmsg + Convert.ToChar(myProcess.StandardOutput.Read())
         Loop
         returnmsg += "enable" + vbCrLf
         myProcess.StandardInput.WriteLine("ENABLE_PASSWORD")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
+            recvmsg = myProcess.StandardOutput.ReadLine
         Loop
 
         myProcess.StandardInput.WriteLine("terminal length  0")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
+            recvmsg = myProcess.StandardOutput.ReadLine
         Loop
         myProcess.StandardOutput.ReadLine()
         myProcess.StandardInput.WriteLine("sh run")
         myProcess.StandardOutput.ReadLine()
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
-            returnmsg = returnmsg & sendmsg + vbCrLf
+            recvmsg = myProcess.StandardOutput.ReadLine
+            returnmsg = returnmsg & recvmsg + vbCrLf
         Loop
         RichTextBox1.Text = returnmsg
         ' The first exit ends the session and the second the shell, before the handle is closed.
@@ -405,10 +405,10 @@ Partial Public Class Form1
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim i As Integer = 1
-        Dim directory, msg, returnmsg, sendmsg As String
+        Dim directory, msg, returnmsg, recvmsg As String
         directory = ""
         returnmsg = ""
-        sendmsg = ""
+        recvmsg = ""
 
         msg = "plink -telnet 10.20.10.253 "
         Dim myProcess As New Process
@@ -422,55 +422,55 @@ Partial Public Class Form1
         myProcess.StandardInput.WriteLine("I:")
         myProcess.StandardInput.WriteLine("cd\vision_console\vision_console")
         myProcess.StandardInput.WriteLine(msg)
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("User Access Verification".ToLower))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("User Access Verification".ToLower))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine()
-            returnmsg = returnmsg + sendmsg + vbCrLf
+            recvmsg = myProcess.StandardOutput.ReadLine()
+            returnmsg = returnmsg + recvmsg + vbCrLf
         Loop
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("password:"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("password:"))
             i += 1
             Application.DoEvents()
-            sendmsg = sendmsg + Convert.ToChar(myProcess.StandardOutput.Read())
+            recvmsg = recvmsg + Convert.ToChar(myProcess.StandardOutput.Read())
             Application.DoEvents()
         Loop
         myProcess.StandardInput.WriteLine("ROUTER_B_PASSWORD")
         returnmsg = ""
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains(">"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains(">"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
-            returnmsg = returnmsg & sendmsg
+            recvmsg = myProcess.StandardOutput.ReadLine
+            returnmsg = returnmsg & recvmsg
         Loop
         myProcess.StandardInput.WriteLine("en")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("password:"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("password:"))
             Application.DoEvents()
-            sendmsg = sendmsg + Convert.ToChar(myProcess.StandardOutput.Read())
+            recvmsg = recvmsg + Convert.ToChar(myProcess.StandardOutput.Read())
         Loop
         returnmsg += "enable" + vbCrLf
         myProcess.StandardInput.WriteLine("ENABLE_PASSWORD")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
+            recvmsg = myProcess.StandardOutput.ReadLine
         Loop
 
         myProcess.StandardInput.WriteLine("terminal length  0")
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
+            recvmsg = myProcess.StandardOutput.ReadLine
         Loop
         myProcess.StandardOutput.ReadLine()
         myProcess.StandardInput.WriteLine("sh ip route")
         myProcess.StandardOutput.ReadLine()
-        sendmsg = ""
-        Do Until (sendmsg.ToLower.Contains("#"))
+        recvmsg = ""
+        Do Until (recvmsg.ToLower.Contains("#"))
             Application.DoEvents()
-            sendmsg = myProcess.StandardOutput.ReadLine
-            returnmsg = returnmsg & sendmsg + vbCrLf
+            recvmsg = myProcess.StandardOutput.ReadLine
+            returnmsg = returnmsg & recvmsg + vbCrLf
         Loop
         RichTextBox1.Text = returnmsg
         ' The first exit ends the session and the second the shell, before the handle is closed.

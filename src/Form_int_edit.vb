@@ -56,7 +56,7 @@ Public Class Form_int_edit
         p_Test.StandardInput.Write("sh end_dalvezo" & vbCr)
         ' As in the main window: the lines after the first "!" are the interface's block.
         Dim tmline1 As String = ""
-        Dim bb As Boolean = False
+        Dim begin As Boolean = False
         current_int_setting = ""
         While tmline1.Contains("sh end_dalvezo") = False
             tmline1 = p_Test.StandardOutput.ReadLine()
@@ -69,8 +69,8 @@ Public Class Form_int_edit
                 Label13.Visible = False
                 Exit Sub
             End If
-            If tmline1.Contains("!") Then bb = True
-            If bb = True And tmline1.Contains("dalvezo") = False And tmline1.Contains("!") = False Then
+            If tmline1.Contains("!") Then begin = True
+            If begin = True And tmline1.Contains("dalvezo") = False And tmline1.Contains("!") = False Then
                 current_int_setting += tmline1 & vbNewLine
             End If
         End While

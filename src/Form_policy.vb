@@ -45,61 +45,61 @@ Public Class Form_policy
                 Exit Sub
             End If
             sr = New StreamReader(Application.StartupPath & "\txt_showrunning.txt")
-            Dim room As String = ""
+            Dim line As String = ""
 
-            Dim temp1 As String = ""
-            Dim temp2 As String = ""
-            Dim temp3 As String = ""
-            Dim rc As Boolean = False
+            Dim mapname As String = ""
+            Dim mapline As String = ""
+            Dim mapsetting As String = ""
+            Dim inmap As Boolean = False
 
             ' Reading stops only at a line containing the marker. At end of file ReadLine gives
             ' Nothing, which is turned into "", so a file without the marker never ends the loop.
-            Do While room.ToLower.Contains("hello_dalvezo") = False
+            Do While line.ToLower.Contains("hello_dalvezo") = False
                 Application.DoEvents()
-                room = sr.ReadLine
-                If room = Nothing Then room = ""
+                line = sr.ReadLine
+                If line = Nothing Then line = ""
 
 
-                If room.ToLower.Contains("route-map ") = True And room.ToLower.Contains("policy route-map ") = False Then
-                    rc = True
-                    temp2 = room
-                    room = room.Replace("route-map ", "")
-                    room = room.Trim()
+                If line.ToLower.Contains("route-map ") = True And line.ToLower.Contains("policy route-map ") = False Then
+                    inmap = True
+                    mapline = line
+                    line = line.Replace("route-map ", "")
+                    line = line.Trim()
                     ' The name runs up to the first space. For example, "route-map PBR1 permit 10"
                     ' gives "PBR1". A line with no space after the name makes Substring throw, and
                     ' the outer Catch then closes the file and ends the scan quietly.
-                    room = room.Substring(0, InStr(room, " ") - 1)
+                    line = line.Substring(0, InStr(line, " ") - 1)
                     ' Only consecutive lines of the same map share a row. A name that comes back
                     ' after a different map starts a new row.
-                    If room <> temp1 Then
+                    If line <> mapname Then
                         Me.bs.AddNew()
                         Me.bs.MoveLast()
                         Dim rowView As DataRowView = Me.bs.Current
-                        temp1 = room
-                        temp3 = temp2 & vbCrLf
-                        rowView.Row.Item("setting") = temp3
-                        rowView.Row.Item("name") = temp1
+                        mapname = line
+                        mapsetting = mapline & vbCrLf
+                        rowView.Row.Item("setting") = mapsetting
+                        rowView.Row.Item("name") = mapname
                         Me.bs.EndEdit()
                     Else
                         Dim rowView As DataRowView = Me.bs.Current
 
-                        temp3 = temp3 & temp2 & vbCrLf
+                        mapsetting = mapsetting & mapline & vbCrLf
 
-                        rowView.Row.Item("setting") = temp3
+                        rowView.Row.Item("setting") = mapsetting
                     End If
 
                 Else
-                    ' "!" ends the current block. It is tested before rc, so the "!" line is never
+                    ' "!" ends the current block. It is tested before inmap, so the "!" line is never
                     ' added to a setting.
-                    If room.ToLower.Contains("!") = True Then
-                        rc = False
+                    If line.ToLower.Contains("!") = True Then
+                        inmap = False
                     End If
-                    If rc = True Then
+                    If inmap = True Then
                         Dim rowView As DataRowView = Me.bs.Current
 
-                        temp3 = temp3 & room & vbCrLf
+                        mapsetting = mapsetting & line & vbCrLf
 
-                        rowView.Row.Item("setting") = temp3
+                        rowView.Row.Item("setting") = mapsetting
                     End If
 
                 End If
@@ -160,8 +160,7 @@ Public Class Form_policy
         Label13.Visible = True
         bs.MoveFirst()
         Dim i As Integer
-        Dim j As Integer = bs.Count
-        For i = 1 To j
+        For i = 1 To bs.Count
             Dim rowView As DataRowView = Me.bs.Current
             Dim temp As String = Trim(CStr(rowView.Row.Item("setting")))
             Dim tempsplit() As String
@@ -233,8 +232,8 @@ Public Class Form_policy
         Dim response1 As String = ""
         ' The second command exists only so its text shows up in the output. Every line read
         ' before it is thrown away.
-        p_Test.StandardInput.Write("show version" & "" & vbCr)
-        p_Test.StandardInput.Write("show hello_dalvezo_version" & "" & vbCr)
+        p_Test.StandardInput.Write("show version" & vbCr)
+        p_Test.StandardInput.Write("show hello_dalvezo_version" & vbCr)
         Do While response1.ToLower.Contains("hello_dalvezo_version") = False
             System.Windows.Forms.Application.DoEvents()
             response1 = p_Test.StandardOutput.ReadLine

@@ -460,9 +460,7 @@ Public Class Form_static_route
     End Sub
 
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
-        Dim IPA As String
-        IPA = TextBox1.Text
-        If TextBox1.Text <> "" And Regex.IsMatch(IPA, "^(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\." & "(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\." & "(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\." & "(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])" & "$") = False Then
+        If TextBox1.Text <> "" And Regex.IsMatch(TextBox1.Text, "^(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\." & "(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\." & "(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])\." & "(\d{1,2}|1\d\d|2[0-4]\d|25[0-5])" & "$") = False Then
             MsgBox("目的地址输入错误，请检查。")
         End If
     End Sub
@@ -482,12 +480,11 @@ Public Class Form_static_route
     End Sub
 
     Private Sub text_cal()
-        Dim vvvv, ggg As String
-        ggg = ComboBox1.Text.Substring(0, InStr(ComboBox1.Text & "/", "/") - 1) + "  "
+        Dim maskstr As String
+        maskstr = ComboBox1.Text.Substring(0, InStr(ComboBox1.Text & "/", "/") - 1) + "  "
 
 
-        vvvv = "ip route  " + TextBox1.Text + "  " + ggg + TextBox2.Text + "  " + TextBox3.Text
-        TextBox4.Text = vvvv
+        TextBox4.Text = "ip route  " + TextBox1.Text + "  " + maskstr + TextBox2.Text + "  " + TextBox3.Text
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
@@ -506,11 +503,11 @@ Public Class Form_static_route
             Label13.Visible = False
             Exit Sub
         End If
-        Dim vvvv, ggg As String
-        ggg = ComboBox1.Text.Substring(0, InStr(ComboBox1.Text & "/", "/") - 1) + "  "
+        Dim routecmd, maskstr As String
+        maskstr = ComboBox1.Text.Substring(0, InStr(ComboBox1.Text & "/", "/") - 1) + "  "
 
 
-        vvvv = "ip route  " + TextBox1.Text + "  " + ggg + TextBox2.Text + "  " + TextBox3.Text
+        routecmd = "ip route  " + TextBox1.Text + "  " + maskstr + TextBox2.Text + "  " + TextBox3.Text
 
 
         rz = "日期：" & Strings.Format(Now, "yyyy-MM-dd HH:mm:ss") & "  "
@@ -518,7 +515,7 @@ Public Class Form_static_route
         rz = rz & "登录主机：" & hostip & "  "
         rz = rz & "操作命令：" + vbCrLf
         rz = rz & "conf t" + vbCrLf
-        rz = rz & vvvv + vbCrLf
+        rz = rz & routecmd + vbCrLf
 
         p_Test = New System.Diagnostics.Process
         p_Test.StartInfo.FileName = "cmd.exe"
@@ -566,7 +563,7 @@ Public Class Form_static_route
         success1 = True
 
         p_Test.StandardInput.Write("conf t" & vbCr)
-        p_Test.StandardInput.Write(vvvv & vbCr)
+        p_Test.StandardInput.Write(routecmd & vbCr)
 
         p_Test.StandardInput.WriteLine("exit")
         p_Test.StandardInput.WriteLine("exit")
@@ -751,7 +748,7 @@ Public Class Form_static_route
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim srs As String
-        Dim oneline As String()
+        Dim lines As String()
         Dim tbuz As String
         tbuz = ""
 
@@ -759,13 +756,13 @@ Public Class Form_static_route
 
         srs = My.Computer.FileSystem.ReadAllText(od.FileName)
         Try
-            oneline = srs.Split(vbCrLf)
-            For Each lineone As String In oneline
-                If lineone.Length > 2 And lineone.ToLower.Contains("ip route") Then
+            lines = srs.Split(vbCrLf)
+            For Each line As String In lines
+                If line.Length > 2 And line.ToLower.Contains("ip route") Then
 
-                    lineone = lineone.Replace(vbCr, "")
-                    lineone = lineone.Replace(vbLf, "")
-                    tbuz = tbuz & lineone & vbCrLf
+                    line = line.Replace(vbCr, "")
+                    line = line.Replace(vbLf, "")
+                    tbuz = tbuz & line & vbCrLf
 
                 End If
             Next
@@ -814,12 +811,12 @@ Public Class Form_static_route
         p_Test.StandardInput.Write("conf t" & vbCr)
         p_Test.StandardInput.Write(tbuz & vbCr)
         p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
-        Dim aline As String
-        aline = ""
+        Dim output As String
+        output = ""
 
-        While Not aline.ToLower.Contains("hello_dalvezo")
+        While Not output.ToLower.Contains("hello_dalvezo")
             Application.DoEvents()
-            aline = aline & p_Test.StandardOutput.ReadLine() + vbCrLf
+            output = output & p_Test.StandardOutput.ReadLine() + vbCrLf
             If timeout1 = True Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
@@ -859,10 +856,10 @@ Public Class Form_static_route
         p_Test.StandardInput.Write("sh run" & vbCr)
         p_Test.StandardInput.Write("sh hello_dalvezo" & vbCr)
 
-        aline = ""
-        While Not aline.ToLower.Contains("hello_dalvezo")
+        output = ""
+        While Not output.ToLower.Contains("hello_dalvezo")
             Application.DoEvents()
-            aline = aline & p_Test.StandardOutput.ReadLine() + vbCrLf
+            output = output & p_Test.StandardOutput.ReadLine() + vbCrLf
             If timeout1 = True Then
                 MsgBox("连接超时失败,请重新建立连接。")
                 constr = ""
@@ -877,7 +874,7 @@ Public Class Form_static_route
 
         End While
 
-        If Not aline.ToLower.Contains("#") Then
+        If Not output.ToLower.Contains("#") Then
             MsgBox("连接失败，请重新建立连接")
             constr = ""
             Form1.BackgroundWorker1.CancelAsync()
@@ -889,7 +886,7 @@ Public Class Form_static_route
             success1 = True
 
             If My.Computer.FileSystem.FileExists(Application.StartupPath + "\txt_showrunning.txt") Then My.Computer.FileSystem.DeleteFile(Application.StartupPath + "\txt_showrunning.txt")
-            My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\txt_showrunning.txt", aline, False)
+            My.Computer.FileSystem.WriteAllText(Application.StartupPath + "\txt_showrunning.txt", output, False)
             p_Test.StandardInput.WriteLine("exit")
             p_Test.StandardInput.WriteLine("exit")
             p_Test.StandardInput.WriteLine("exit")

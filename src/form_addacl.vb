@@ -17,8 +17,8 @@ Public Class form_addacl
         ' command is sent.
         For i = 1 To Form1.bsacl.Count
 
-            Dim dvh_int As DataRowView = DirectCast(Form1.bsacl.Current, DataRowView)
-            If TextBox1.Text.ToLower = dvh_int.Row("name").ToString.ToLower Then
+            Dim dv_acl As DataRowView = DirectCast(Form1.bsacl.Current, DataRowView)
+            If TextBox1.Text.ToLower = dv_acl.Row("name").ToString.ToLower Then
                 MsgBox("存在该acl名称或编号。")
                 Button1.Enabled = True
                 Me.Cursor = Cursors.Arrow
@@ -150,14 +150,14 @@ Public Class form_addacl
         p_Test.StandardInput.WriteLine("exit")
         p_Test.StandardInput.WriteLine("exit")
         readstring = ""
-        Dim o2 As String
-        o2 = ""
+        Dim line As String
+        line = ""
         ' Every line up to and including the end marker is kept, each ending in CRLF.
-        While o2.ToLower.Contains("hello_dalvezo_show_running_end") = False  '（方法）
+        While line.ToLower.Contains("hello_dalvezo_show_running_end") = False  '（方法）
             Application.DoEvents()
-            o2 = p_Test.StandardOutput.ReadLine
-            If o2 Is Nothing Then sessionlost() : Exit Sub
-            readstring = readstring & o2 & vbCrLf
+            line = p_Test.StandardOutput.ReadLine
+            If line Is Nothing Then sessionlost() : Exit Sub
+            readstring = readstring & line & vbCrLf
 
         End While
 

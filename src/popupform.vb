@@ -372,16 +372,15 @@ Public Class popupform
         p_Test.StandardInput.Write("sh hello_dalvezo_show_running_end" + vbCr)
         s = ""
         entireoutput = ""
-        ' Here entireoutput holds the last line read and s collects the file content.
-        Do While Not (entireoutput.ToLower.Contains("hello_dalvezo_show_running_end"))
+        Do While Not (s.ToLower.Contains("hello_dalvezo_show_running_end"))
             System.Windows.Forms.Application.DoEvents()
-            entireoutput = p_Test.StandardOutput.ReadLine()
-            s = s + entireoutput + vbCrLf
+            s = p_Test.StandardOutput.ReadLine()
+            entireoutput = entireoutput + s + vbCrLf
         Loop
         If My.Computer.FileSystem.FileExists(System.Windows.Forms.Application.StartupPath + "\txt_showrunning.txt") Then
             My.Computer.FileSystem.DeleteFile(System.Windows.Forms.Application.StartupPath + "\txt_showrunning.txt")
         End If
-        My.Computer.FileSystem.WriteAllText(System.Windows.Forms.Application.StartupPath + "\txt_showrunning.txt", s, False)
+        My.Computer.FileSystem.WriteAllText(System.Windows.Forms.Application.StartupPath + "\txt_showrunning.txt", entireoutput, False)
         p_Test.StandardInput.WriteLine("exit")
         p_Test.StandardInput.WriteLine("exit")
         p_Test.StandardInput.WriteLine("exit")
