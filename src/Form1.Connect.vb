@@ -108,7 +108,7 @@ Partial Public Class Form1
         Me.usernametext.Text = ""
         Me.passwordtext.Text = ""
         Me.enablepasswordtext.Text = ""
-        ' Pending edits are committed before Update writes the deletions to the database, then
+        ' Pending edits are committed before Update writes the deletions to data.xml, then
         ' Fill reloads the table.
         Me.bshistory.EndEdit()
         Me.HistoryTableAdapter.Update(Me.DataDataSet.history)

@@ -444,7 +444,7 @@ Partial Public Class Form1
 
         Catch ex As Exception
             ' Such as the session ending before its marker, when ReadLine gives Nothing. cmd.exe
-            ' and plink are stopped only if they are still running. A failure to update the
+            ' is stopped only if it is still running. A failure to update the
             ' status text is ignored.
             If Not p_Test.HasExited Then
                 p_Test.Kill()

@@ -42,7 +42,7 @@ Partial Public Class Form1
             p_Test.StartInfo.RedirectStandardError = True
             p_Test.StartInfo.CreateNoWindow = True
             Environment.CurrentDirectory = Application.StartupPath
-            ' These must be reset before the run, because the read loops below stop early only on
+            ' These must be reset before the run, because the first read loop below stops early on
             ' timeout1.
             success1 = False
             timeout1 = False

@@ -172,7 +172,8 @@ Public Class Form_policy
                 If TextBox1.Text = "" Or ComboBox1.Text = "" Or ComboBox2.Text = "" Then
                 End If
                 Dim writestr As String = TextBox2.Text
-                ' A line break in the preview stops the write before anything is sent.
+                ' With a row in the grid, a line break in the preview stops the write before anything
+                ' is sent.
                 If writestr.Contains(vbCrLf) Then
                     writestr = TextBox2.Text.Substring(0, InStr(TextBox2.Text, vbCrLf) - 1)
                     MsgBox("语句没有填全。")

@@ -1,6 +1,6 @@
 ' Stand-in for a Cisco IOS router (a device that is not on these machines), answering as
 ' ../shared/device-formats.md says: a telnet server on 127.0.0.1 that logs a session in, echoes
-' every line after the prompt and carries out IOS commands on one running configuration shared
+' every command line after the prompt and carries out IOS commands on one running configuration shared
 ' by all sessions. It never writes the configuration file back.
 ' Usage: mono router.exe [CONFIG-FILE [PORT]]   (defaults: router.cfg beside the exe, port 23)
 
