@@ -375,6 +375,7 @@ Public Class popupform
         Do While Not (s.ToLower.Contains("hello_dalvezo_show_running_end"))
             System.Windows.Forms.Application.DoEvents()
             s = p_Test.StandardOutput.ReadLine()
+            If s Is Nothing Then sessionlost() : Exit Sub
             entireoutput = entireoutput + s + vbCrLf
         Loop
         If My.Computer.FileSystem.FileExists(System.Windows.Forms.Application.StartupPath + "\txt_showrunning.txt") Then
